@@ -1,0 +1,4 @@
+Partial Class FormReleveImage
+    Inherits System.Windows.Forms.Form
+
+End Class
