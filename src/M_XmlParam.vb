@@ -1,145 +1,114 @@
-Option Explicit On
 Option Strict On
+Option Explicit On
+Option Infer Off
+
 
 Imports System.Xml
 
-''' <summary>
-''' Reads and writes the settings file: a AlbeMex root holding Sauvegarde, Image, Auteur and Mail
-''' elements.
-''' </summary>
 Module M_XmlParam
-#If DEBUG Then
-    ''' <summary>
-    ''' Debug builds use Config.xml; other builds use a file named config with no extension.
-    ''' </summary>
-    Private Const Cst_NomFichierConfig As String = "Config.xml"
-#Else
-    Private Const Cst_NomFichierConfig As String = "config"
-#End If
-    Private Const Cst_RacineXml As String = "AlbeMex"
-    ''' <summary>
-    ''' Put directly in front of the file name, so a non-empty value must end with a path separator.
-    ''' While empty, the name is resolved against the current directory.
-    ''' </summary>
-    Private m_StrCheminConfig As String = "" ' on lit toujours dans le même repertoire que la dll
 
-#Region "Chargement Paramétres"
-    Public Sub ChargeParam(ByVal StrCheminConfig As String, _
-                           ByRef StrRepSauveg As String, _
-                           ByRef StrRepImage As String, _
-                           ByRef LngHauteur As Long, _
-                           ByRef StrAuteur As String, _
-                           ByRef StrMail As String)
 
-        Dim StrCheminComplet As String
-        Dim XmlDerivation As XmlDocument
-        Dim Node_AlbeMex As XmlNode
-        Dim Node_Created As String = ""
+	''' <summary>
+	''' Returns "" when the element is Nothing, the node is missing or reading fails, so callers
+	''' cannot tell these cases from an empty value.
+	''' </summary>
+	Private Function mLectureInfo(ByRef XmlElt As XmlElement, ByVal Str_XPath As String) As String
+		Dim Str_Valeur As String = ""
 
-        Try
-            StrCheminComplet = m_StrCheminConfig & Cst_NomFichierConfig
-            Console.WriteLine(StrCheminComplet)
+		Try
+			If XmlElt Is Nothing = False Then
+				Dim XmlElt_Info As XmlElement = CType(XmlElt.SelectSingleNode(Str_XPath), XmlElement)
+				If XmlElt_Info Is Nothing = False Then
+					Str_Valeur = M_Divers.LectureCData(XmlElt_Info)
+					XmlElt_Info = Nothing
+				End If
+			End If
+		Catch Exp As Exception
+		Finally
+			mLectureInfo = Str_Valeur
+		End Try
+	End Function
 
-            XmlDerivation = New XmlDocument
-            ' With no resolver, DTDs and external entities named in the file are not fetched.
-            XmlDerivation.XmlResolver = Nothing
-            ' A missing or malformed file throws here and is swallowed below, leaving the caller's
-            ' values untouched.
-            XmlDerivation.Load(StrCheminComplet)
 
-            ' Charge noeud AlbeMex
-            Node_AlbeMex = XmlDerivation.SelectSingleNode("/" & Cst_RacineXml)
+	''' <summary>
+	''' The outputs keep the caller's values only if the file cannot be loaded or has no /config
+	''' root. Otherwise a missing node sets its output to "".
+	''' </summary>
+	Public Sub ChargeParam(ByVal Str_CheminConfig As String, ByRef Str_RepSauvegarde As String, _
+		ByRef Str_RepImage As String, ByRef Lng_HauteurImage As Long, ByRef Str_Auteur As String, ByRef Str_MailAuteur As String)
+		Dim Str_Temp As String = ""
 
-            ChargeConfig(Node_AlbeMex, StrRepSauveg, StrRepImage, StrAuteur, StrMail)
+		Try
+			Dim XmlDoc As XmlDocument = Nothing
+			M_Config.ChargeDocXml(XmlDoc, Str_CheminConfig)
+			Dim XmlElt_Config As XmlElement = CType(XmlDoc.SelectSingleNode("/config"), XmlElement)
+			If XmlElt_Config Is Nothing = False Then
 
-            If Not Node_AlbeMex Is Nothing Then Node_AlbeMex = Nothing
-            If Not XmlDerivation Is Nothing Then XmlDerivation = Nothing
-        Catch ex As Exception
+				Str_RepSauvegarde = mLectureInfo(XmlElt_Config, "repsauvegarde")
+				Str_RepImage = mLectureInfo(XmlElt_Config, "repimage")
+				Str_Temp = mLectureInfo(XmlElt_Config, "hauteurimage")
+				' A non-numeric value leaves the caller's height unchanged, and "12.6" becomes 13.
+				' A value too large for Long throws here, so author and mail are then not read.
+				If IsNumeric(Str_Temp) = True Then Lng_HauteurImage = CLng(Str_Temp)
+				Str_Auteur = mLectureInfo(XmlElt_Config, "auteur")
+				Str_MailAuteur = mLectureInfo(XmlElt_Config, "mailauteur")
 
-        End Try
-    End Sub
+				XmlElt_Config = Nothing
+			End If
+		Catch Exp As Exception
+		End Try
+	End Sub
 
-    ''' <summary>
-    ''' All four outputs are cleared first, so an element absent from the file comes back as an
-    ''' empty string.
-    ''' </summary>
-    Private Sub ChargeConfig(ByVal Node As XmlNode, ByRef StrRepSauveg As String, ByRef StrRepImage As String, ByRef StrAuteur As String, ByRef StrMail As String)
-        Dim i As Integer
-        Dim ChildNode As XmlNode
 
-        StrRepSauveg = ""
-        StrRepImage = ""
-        StrAuteur = ""
-        StrMail = ""
+	''' <summary>
+	''' Writes only into an existing node and never creates one. Returns False when the node is
+	''' missing.
+	''' </summary>
+	Private Function mEcritureInfo(ByRef XmlElt As XmlElement, ByVal Str_XPath As String, ByVal Str_Valeur As String) As Boolean
+		Dim Bln_Retour As Boolean
 
-        If Node.HasChildNodes Then
-            With Node.ChildNodes
-                For i = 0 To .Count - 1
-                    ChildNode = CType(.Item(i), XmlNode)
-                    ' Names are matched case-sensitively. Unknown elements are ignored, and a
-                    ' repeated element keeps its last value.
-                    Select Case ChildNode.Name
-                        Case "Sauvegarde"
-                            StrRepSauveg = ChildNode.InnerText
-                        Case "Image"
-                            StrRepImage = ChildNode.InnerText
-                        Case "Auteur"
-                            StrAuteur = ChildNode.InnerText
-                        Case "Mail"
-                            StrMail = ChildNode.InnerText
-                    End Select
-                Next i
-            End With
-        End If
-    End Sub
-#End Region
+		Try
+			If XmlElt Is Nothing = False Then
+				Dim XmlElt_Info As XmlElement = CType(XmlElt.SelectSingleNode(Str_XPath), XmlElement)
+				If XmlElt_Info Is Nothing = False Then
+					M_Divers.EcritureCData(XmlElt_Info, Str_Valeur)
+					Bln_Retour = True
+				End If
+				XmlElt_Info = Nothing
+			End If
+		Catch Exp As Exception
+		Finally
+			mEcritureInfo = Bln_Retour
+		End Try
+	End Function
 
-#Region "Sauvegarde Paramétres"
-    Public Sub SauveParam(ByVal StrCheminConfig As String, _
-                          ByVal StrRepSauveg As String, _
-                          ByVal StrRepImage As String, _
-                          ByVal LngHauteur As Long, _
-                          ByVal StrAuteur As String, _
-                          ByVal StrMail As String)
-        Dim StrCheminComplet As String
-        Dim Writer As XmlTextWriter
 
-        Try
-            StrCheminComplet = m_StrCheminConfig & Cst_NomFichierConfig
-            Console.WriteLine(StrCheminComplet)
+	Public Sub SauveParam(ByVal Str_CheminConfig As String, ByVal Str_RepSauvegarde As String, _
+		ByVal Str_RepImage As String, ByVal Lng_HauteurImage As Long, ByVal Str_Auteur As String, ByVal Str_MailAuteur As String)
+		
+		Try
+			' The file is rebuilt from InitConfig rather than loaded, so anything else in the old
+			' config is lost. Nothing is saved unless that template has a /config root.
+			Dim XmlDoc As New XmlDocument
+			M_Config.InitConfig(XmlDoc)
 
-            ' Creates or overwrites the file, encoded as UTF-8.
-            Writer = New XmlTextWriter(StrCheminComplet, System.Text.Encoding.UTF8)
-            With Writer
-                .WriteStartDocument()
-                .WriteStartElement(Cst_RacineXml)
+			Dim XmlElt_Config As XmlElement = CType(XmlDoc.SelectSingleNode("/config"), XmlElement)
+			If XmlElt_Config Is Nothing = False Then
 
-                ' These element names must stay identical to the ones matched in ChargeConfig.
-                .WriteStartElement("Sauvegarde")
-                .WriteString(StrRepSauveg)
-                .WriteEndElement()
+				mEcritureInfo(XmlElt_Config, "repsauvegarde", Str_RepSauvegarde)
+				mEcritureInfo(XmlElt_Config, "repimage", Str_RepImage)
+				mEcritureInfo(XmlElt_Config, "hauteurimage", Lng_HauteurImage.ToString)
+				mEcritureInfo(XmlElt_Config, "auteur", Str_Auteur)
+				mEcritureInfo(XmlElt_Config, "mailauteur", Str_MailAuteur)
 
-                .WriteStartElement("Image")
-                .WriteString(StrRepImage)
-                .WriteEndElement()
+				XmlDoc.Save(Str_CheminConfig)
 
-                .WriteStartElement("Auteur")
-                .WriteString(StrAuteur)
-                .WriteEndElement()
+				XmlDoc = Nothing
+			End If
+		Catch Exp As Exception
+			' Rethrown so the caller sees a failed save.
+			Throw Exp
+		End Try
+	End Sub
 
-                .WriteStartElement("Mail")
-                .WriteString(StrMail)
-                .WriteEndElement()
-
-                .WriteEndElement()
-                .WriteEndDocument()
-                .Flush()
-                .Close()
-            End With
-        Catch ex As Exception
-            ' Rethrown so the caller sees a failed save.
-            Throw ex
-        End Try
-    End Sub
-#End Region
 End Module
