@@ -168,13 +168,80 @@ Public Class FormPrincipal
     End Sub
 
     Private Sub CutToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CutToolStripMenuItem.Click
+        Dim Ctrl As Object
+        Dim Str_Erreur As String = ""
+
+        Try
+            Ctrl = mChampActif()
+            If Ctrl IsNot Nothing AndAlso Ctrl.SelectedText.Length > 0 Then
+                Clipboard.SetText(Ctrl.SelectedText)
+                Ctrl.SelectedText = ""
+            End If
+        Catch ex As Exception
+            Str_Erreur = "Procedure FormPrincipal(CutToolStripMenuItem_Click); Erreur : " & ex.Message
+        Finally
+            If Str_Erreur.Length > 0 Then
+                MsgBox(Str_Erreur, MsgBoxStyle.Critical)
+            End If
+        End Try
     End Sub
 
     Private Sub CopyToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyToolStripMenuItem.Click
+        Dim Ctrl As Object
+        Dim Str_Erreur As String = ""
+
+        Try
+            Ctrl = mChampActif()
+            If Ctrl IsNot Nothing AndAlso Ctrl.SelectedText.Length > 0 Then
+                Clipboard.SetText(Ctrl.SelectedText)
+            End If
+        Catch ex As Exception
+            Str_Erreur = "Procedure FormPrincipal(CopyToolStripMenuItem_Click); Erreur : " & ex.Message
+        Finally
+            If Str_Erreur.Length > 0 Then
+                MsgBox(Str_Erreur, MsgBoxStyle.Critical)
+            End If
+        End Try
     End Sub
 
     Private Sub PasteToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PasteToolStripMenuItem.Click
+        Dim Ctrl As Object
+        Dim Str_Erreur As String = ""
+
+        Try
+            Ctrl = mChampActif()
+            If Ctrl IsNot Nothing AndAlso Clipboard.ContainsText() Then
+                Ctrl.SelectedText = Clipboard.GetText()
+            End If
+        Catch ex As Exception
+            Str_Erreur = "Procedure FormPrincipal(PasteToolStripMenuItem_Click); Erreur : " & ex.Message
+        Finally
+            If Str_Erreur.Length > 0 Then
+                MsgBox(Str_Erreur, MsgBoxStyle.Critical)
+            End If
+        End Try
     End Sub
+
+    ''' <summary>
+    ''' Returns the text box or combo box that has the focus in the active survey window, or
+    ''' Nothing when the focus is elsewhere.
+    ''' </summary>
+    Private Function mChampActif() As Control
+        Dim m_FormReleve As FormReleveImage = Nothing
+        Dim Ctrl As Control = Nothing
+        Dim Str_Erreur As String = ""
+
+        mReleveActif(m_FormReleve, Str_Erreur)
+        If m_FormReleve IsNot Nothing Then
+            ' A container (the split panel) hands on to the control that has its focus.
+            Ctrl = m_FormReleve.ActiveControl
+            Do While TypeOf Ctrl Is ContainerControl
+                Ctrl = CType(Ctrl, ContainerControl).ActiveControl
+            Loop
+            If Not (TypeOf Ctrl Is TextBoxBase Or TypeOf Ctrl Is ComboBox) Then Ctrl = Nothing
+        End If
+        Return Ctrl
+    End Function
 
     Private Sub ToolBarToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolBarToolStripMenuItem.Click
         Me.ToolStrip.Visible = Me.ToolBarToolStripMenuItem.Checked
@@ -563,10 +630,10 @@ Public Class FormPrincipal
 
         Try
 
-            Str_CheminFicAide = My.Application.Info.DirectoryPath & "\Doc utilisation editeur CGW.pdf"
+            Str_CheminFicAide = IO.Path.Combine(My.Application.Info.DirectoryPath, "Doc utilisation editeur CGW.pdf")
             If Dir(Str_CheminFicAide, FileAttribute.Archive).Length > 0 Then
                 p_Process = New Process
-                p_Process.StartInfo.FileName = "Doc utilisation editeur CGW V3.pdf"
+                p_Process.StartInfo.FileName = Str_CheminFicAide
                 p_Process.StartInfo.Verb = "Open"
                 p_Process.StartInfo.CreateNoWindow = False
                 p_Process.Start()

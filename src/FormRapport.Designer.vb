@@ -40,7 +40,7 @@ Partial Class FormRapport
         Me.ReportViewer1.BackgroundImage = Nothing
         Me.ReportViewer1.Font = Nothing
         ReportDataSource1.Name = "Editeur_AlbeMex_FormReleve"
-        ReportDataSource1.Value = Nothing
+        ReportDataSource1.Value = Me.FormReleveBindingSource
         Me.ReportViewer1.LocalReport.DataSources.Add(ReportDataSource1)
         Me.ReportViewer1.LocalReport.ReportEmbeddedResource = "Editeur_AlbeMex.R_Releve.rdlc"
         Me.ReportViewer1.Name = "ReportViewer1"

@@ -28,11 +28,27 @@ Public Class FormRapport
         Me.ReportViewer1.RefreshReport()
     End Sub
     Private Sub mConnectXml2Ds(ByRef XmlDoc As XmlDocument)
+        Dim Str_Valeur As String = ""
         Try
 
-            ' ReadXml merges into rows already in Ds_Individus, so setting the document twice adds
-            ' both sets of rows.
-            Ds_Individus.ReadXml(New XmlNodeReader(XmlDoc), XmlReadMode.Auto)
+            ' The report's table takes one row per grave and one column per grave field. Rows are
+            ' added to those already in Ds_Individus, so setting the document twice adds both sets.
+            Dim Dt_Tombes As DataTable = Ds_Individus.Tables("tombe")
+            If Dt_Tombes Is Nothing Then
+                Dt_Tombes = Ds_Individus.Tables.Add("tombe")
+                For Each Str_Champ As String In M_DeclareConst.Cst_TombeCgw.Split(";"c)
+                    Dt_Tombes.Columns.Add(Str_Champ)
+                Next
+            End If
+            For Each XmlElt_Tombe As XmlElement In XmlDoc.SelectNodes("//releve/tombes/tombe")
+                Dim Row As DataRow = Dt_Tombes.NewRow()
+                For Each Col As DataColumn In Dt_Tombes.Columns
+                    M_XmlDocObvorio.LectureInfo(XmlElt_Tombe, Col.ColumnName, Str_Valeur)
+                    Row(Col) = Str_Valeur
+                Next
+                Dt_Tombes.Rows.Add(Row)
+            Next
+            FormReleveBindingSource.DataMember = "tombe"
         Catch ex As Exception
         End Try
     End Sub

@@ -167,6 +167,7 @@ Partial Public Class FormReleveImage
 
                         'Sauvegarde le relevé
                         Bol_Result = Save(Str_Erreur)
+                        If Not Bol_Result Then e.Cancel = True
 
                     End If
 
@@ -322,6 +323,9 @@ Partial Public Class FormReleveImage
                 Exit Try
 
             End If
+
+            'Refuse le point-virgule, séparateur des fichiers Cgw et Csv, dans tous les champs
+            If Not mTestPointVirgule(Tlp_Individu, Str_Erreur) Then Exit Try
 
             'Verifie que les dates soient saisies conformément
             If Str_Date1.Length > 0 And CoherenceDate(Str_Date1) <> 1 Then

@@ -307,7 +307,7 @@ Partial Public Class FormReleveImage
         End Try
     End Sub
 
-    Private Sub Tbx_Tombe_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Tbx_Tombe.TextChanged
+    Private Sub Tbx_Tombe_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Tbx_Tombe.TextChanged, Tbx_NumAnnee.TextChanged, Tbx_NotesIndiv.TextChanged
         Dim Str_Erreur As String = ""
         Try
             If m_BolChargeDonnees = False Then

@@ -614,7 +614,7 @@ Partial Public Class FormReleveImage
 
     End Sub
 
-    Private Sub Tbx_Info_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Tbx_NotesTombe.Validating
+    Private Sub Tbx_Info_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Tbx_NotesTombe.Validating, Tbx_NotesIndiv.Validating, Cbx_NomConjoint.Validating
         Try
 
             'Verification si l'utilisateur ne rentre pas de point-virgule

@@ -48,11 +48,13 @@ Partial Public Class FormReleveImage
             ' m_BolInitForm is set while TimerMaximise_Tick places the splitter, so that
             ' programmatic move is not written back to the settings.
             If Not m_BolInitForm And Not m_BolCloseForm Then
-                ' Settings are read back first, then written again with only the image height
+                ' Settings are read back first, into local copies so the survey keeps its own
+                ' author, mail and folders, then written again with only the image height
                 ' replaced by the new splitter position.
-                M_XmlParam.ChargeParam(m_StrCheminConfig, m_StrRepSauvegarde, m_StrRepImage, m_LngHauteurImage, m_StrAuteur, m_StrMailAuteur)
+                Dim Str_RepSauvegarde As String = "", Str_RepImage As String = "", Str_Auteur As String = "", Str_MailAuteur As String = ""
+                M_XmlParam.ChargeParam(m_StrCheminConfig, Str_RepSauvegarde, Str_RepImage, m_LngHauteurImage, Str_Auteur, Str_MailAuteur)
                 m_LngHauteurImage = SplitContainer1.SplitterDistance
-                M_XmlParam.SauveParam(m_StrCheminConfig, m_StrRepSauvegarde, m_StrRepImage, m_LngHauteurImage, m_StrAuteur, m_StrMailAuteur)
+                M_XmlParam.SauveParam(m_StrCheminConfig, Str_RepSauvegarde, Str_RepImage, m_LngHauteurImage, Str_Auteur, Str_MailAuteur)
             End If
         Catch ex As Exception
             str_Erreur = "Procedure FormReleveImage(SplitContainer1_SplitterMoved); Erreur : " & ex.Message
@@ -467,7 +469,10 @@ Partial Public Class FormReleveImage
         Dim str_erreur As String = ""
 
         Try
-            If e.KeyCode = Keys.Return Then
+            m_BolSupp = False
+            If e.KeyCode = Keys.Delete Or e.KeyCode = Keys.Back Then
+                m_BolSupp = True
+            ElseIf e.KeyCode = Keys.Return Then
                 mAjoutModifTombe(str_erreur)
             End If
         Catch ex As Exception

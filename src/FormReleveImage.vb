@@ -172,7 +172,7 @@ Partial Public Class FormReleveImage
 
             End If
             m_BolChangesReleve = False
-            m_TypeReleve = 2
+            m_TypeReleve = M_DeclareConst.Cst_TypeCgwx
 
             'PBconflit
             WithXmlElm = CType(m_XmlDocMwg.SelectSingleNode("//releve/tombes/tombe[@inx='0']"), XmlElement)
@@ -242,7 +242,9 @@ Partial Public Class FormReleveImage
     Public Sub Report()
 
         Try
-
+            Dim WithFormRapport As New FormRapport
+            WithFormRapport.DocMwgXml = m_XmlDocMwg
+            WithFormRapport.ShowDialog(Me)
         Catch ex As Exception
         End Try
 

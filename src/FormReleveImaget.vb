@@ -186,7 +186,7 @@ Partial Public Class FormReleveImage
         End Try
     End Sub
 
-    Private Sub Cbx_Prenoms_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Cbx_Prenoms.TextChanged
+    Private Sub Cbx_Prenoms_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Cbx_Prenoms.TextChanged, Cbx_NomConjoint.TextChanged
         Try
             If m_BolCompleteCbx Then
                 If Not m_BolSupp And sender.Text.Length > 0 Then

@@ -15,7 +15,9 @@ Module M_CataLocal
 
             Str_Cheminsource = "//releve/tombes/tombe/info[@libelle='nom']"
             mCreateElement(XmlElt_Racine, "noms/nom", "noms", "nom", XmlDoc_Mwg, Str_Cheminsource)
-            Str_Cheminsource = "//releve/tombes/tombe/info[@libelle='prenoms']"
+            Str_Cheminsource = "//releve/tombes/tombe/info[@libelle='famille']"
+            mCreateElement(XmlElt_Racine, "familles/famille", "familles", "famille", XmlDoc_Mwg, Str_Cheminsource)
+            Str_Cheminsource = "//releve/tombes/tombe/info[@libelle='prenom']"
             mCreateElement(XmlElt_Racine, "prenoms/prenom", "prenoms", "prenom", XmlDoc_Mwg, Str_Cheminsource)
             Str_Cheminsource = "//releve/tombes/tombe/info[@libelle='lddeces']"
             mCreateElement(XmlElt_Racine, "lieus/lieu", "lds", "ld", XmlDoc_Mwg, Str_Cheminsource)

@@ -10,6 +10,11 @@ Module M_Date
             Dim Str_Date2Tab() As String
             Dim Str_OneTab() As String
 
+            ' An uncertain date keeps the "?" or "ca" that CoherenceDate accepts; CDate cannot
+            ' read it, so the dates are compared without it.
+            Str_Date1 = mSansIncertitude(Str_Date1)
+            Str_Date2 = mSansIncertitude(Str_Date2)
+
             ' vérification de date1
             Str_Date1Tab = Str_Date1.Split("/")
             ' Strings are built day/month/year, so CDate reads them correctly only under a culture
@@ -54,6 +59,18 @@ Module M_Date
         Finally
 
         End Try
+    End Function
+    ''' <summary>
+    ''' Removes the leading "?" or "ca" of an uncertain date, as CoherenceDate does.
+    ''' </summary>
+    Private Function mSansIncertitude(ByVal Str_Date As String) As String
+        Str_Date = Str_Date.ToLower
+        If Str_Date.StartsWith("?") Then
+            Str_Date = Str_Date.Substring(1).Trim
+        ElseIf Str_Date.StartsWith("ca") Then
+            Str_Date = Str_Date.Substring(2).Trim
+        End If
+        Return Str_Date
     End Function
     ''' <summary>
     ''' Normalises Str_Valeur in place and returns a state: 1 when valid, a negative code from the
