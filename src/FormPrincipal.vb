@@ -144,11 +144,11 @@ Public Class FormPrincipal
                     If Rep = System.Windows.Forms.DialogResult.OK Then
                         str_CheminComplet = SaveFileDialog.FileName
                         Int_FilterIndex = SaveFileDialog.FilterIndex
-                        Int_GetFileSEP = str_CheminComplet.LastIndexOf("\")
-                        ' Only the file-name part after the last backslash has its spaces
+                        Int_GetFileSEP = str_CheminComplet.LastIndexOf(IO.Path.DirectorySeparatorChar)
+                        ' Only the file-name part after the last path separator has its spaces
                         ' replaced, so folder names keep theirs: "C:\Mes Docs\mon releve.cgw"
                         ' becomes "C:\Mes Docs\mon_releve.cgw". The substring from the separator
-                        ' keeps the backslash itself.
+                        ' keeps the separator itself.
                         str_CheminComplet = str_CheminComplet.Substring(0, Int_GetFileSEP) & str_CheminComplet.Substring(Int_GetFileSEP).Replace(" ", "_")
                         mSave(m_FormReleve, str_CheminComplet, Int_FilterIndex, Str_Erreur)
                     End If
@@ -548,6 +548,8 @@ Public Class FormPrincipal
 
         ' Ajoutez une initialisation quelconque après l'appel InitializeComponent().
         TSB_PropReleve.Enabled = False
+        TSMI_PropReleve.Enabled = False
+        TSMI_FermerReleve.Enabled = False
     End Sub
 
     Private Sub TSMI_FermerReleve_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TSMI_FermerReleve.Click

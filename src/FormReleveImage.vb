@@ -286,9 +286,10 @@ Partial Public Class FormReleveImage
             End If
 
             ' The existing file is deleted permanently, bypassing the recycle bin, before the new
-            ' one is written.
+            ' one is written (IO.File.Delete: Mono's My.Computer.FileSystem.DeleteFile with these
+            ' options looks for a folder and fails).
             If Dir(m_StrFichier, FileAttribute.Archive).Length > 0 Then
-                My.Computer.FileSystem.DeleteFile(m_StrFichier, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                IO.File.Delete(m_StrFichier)
             End If
 
             If m_TypeReleve = M_DeclareConst.Cst_TypeCgw Then
@@ -312,7 +313,7 @@ Partial Public Class FormReleveImage
             ' becomes the backup folder. For example, "C:\Releves\05 - Town.cgw" gives
             ' "C:\Releves". It is written to the config with the author and mail.
             If m_BolParamRenseigne = False Or m_StrRepSauvegarde.Length = 0 Then
-                m_StrRepSauvegarde = m_StrFichier.Substring(0, m_StrFichier.LastIndexOf("\"))
+                m_StrRepSauvegarde = m_StrFichier.Substring(0, m_StrFichier.LastIndexOf(IO.Path.DirectorySeparatorChar))
                 M_XmlParam.SauveParam(m_StrCheminConfig, m_StrRepSauvegarde, m_StrRepImage, m_LngHauteurImage, m_StrAuteur, m_StrMailAuteur)
                 m_BolParamRenseigne = True
             End If
