@@ -46,7 +46,13 @@ Friend Module Outils
                               End Sub)
         Fil.SetApartmentState(ApartmentState.STA)
         Fil.Start()
-        Fil.Join()
+        ' A window left waiting for an answer (a message box nobody expected) fails the test
+        ' instead of holding the whole run.
+        If Not Fil.Join(TimeSpan.FromSeconds(60)) Then
+            Fil.Abort()
+            Fil.Join(TimeSpan.FromSeconds(5))
+            Throw New TimeoutException("Une fenêtre attend encore une réponse : " & String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(F) F.Text)))
+        End If
         If Erreur IsNot Nothing Then Throw New Exception(Erreur.Message, Erreur)
     End Sub
 
