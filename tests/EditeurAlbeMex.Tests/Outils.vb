@@ -60,10 +60,10 @@ Friend Module Outils
     ''' Once a form of type T is open (a modal dialog the next call shows), runs Agir on it from the
     ''' dialog's own message loop, then closes it if Agir left it open.
     ''' </summary>
-    Public Sub QuandOuvert(Of T As Form)(ByVal Agir As Action(Of T))
+    Public Sub QuandOuvert(Of T As Form)(ByVal Agir As Action(Of T), Optional ByVal NomDeType As String = Nothing)
         Dim Minuterie As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler Minuterie.Tick, Sub()
-                                       Dim F As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                       Dim F As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(O) NomDeType Is Nothing OrElse O.GetType().Name = NomDeType)
                                        If F IsNot Nothing AndAlso F.Visible Then
                                            Minuterie.Stop()
                                            Agir(F)
