@@ -69,6 +69,15 @@ Public Class PhotosTests
                      Declencher(Releve.Hsb_1, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbPosition, 60))
                      Declencher(Releve.Vsb_1, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbPosition, 60))
                      Assert.Empty(Erreurs)
+
+                     ' Parcourir takes another folder.
+                     Dim Autre As String = DossierTemp()
+                     File.Copy(Path.Combine(Dossier, "plan.bmp"), Path.Combine(Autre, "tombe.bmp"))
+                     Releve.Fbd_Repertoire.SelectedPath = Autre
+                     QuandOuvert(Of Form)(Sub(Choix) Choix.DialogResult = DialogResult.OK, "DialogForm")
+                     Releve.Btn_ParcourirImage.PerformClick()
+                     Assert.Equal(Autre, Releve.Tbx_CheminImage.Text)
+                     Assert.Equal("tombe.bmp", Releve.Lv_Image.Items.Cast(Of ListViewItem)().Single().Text)
                  End Sub)
     End Sub
 

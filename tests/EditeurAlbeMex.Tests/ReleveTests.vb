@@ -155,4 +155,22 @@ Public Class ReleveTests
                      Assert.False(Principal.TSMI_PropReleve.Enabled Or Principal.TSMI_FermerReleve.Enabled Or Principal.TSB_PropReleve.Enabled)
                  End Sub)
     End Sub
+
+    <Fact>
+    Public Sub LeProgrammeLanceAvecUnFichierLOuvre()
+        ConfigNeuve("Jean Dupont", "jean@example.org")
+        Dim Fichier As String = Path.Combine(DossierTemp(), "releve.Csv")
+        File.WriteAllLines(Fichier, {"Jean Dupont;jean@example.org", "05;Gap;05061;05000;Cimetière;1;Dupont;DUPONT;Pierre;;;;;;05;Gap;;"})
+        SurFilUI(Sub()
+                     ' The one argument the program is started with, as My.Application hands it
+                     ' on (one instance a thread).
+                     GetType(Microsoft.VisualBasic.ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Global.Editeur_AlbeMex.My.MyProject.Application, New ObjectModel.ReadOnlyCollection(Of String)({Fichier}))
+                     Dim Principal As New FormPrincipal()
+                     Principal.Show()
+                     Pomper()
+                     Dim Releve As FormReleveImage = CType(Principal.MdiChildren.Single(), FormReleveImage)
+                     Assert.Equal("Feuille du relevé - " & Fichier, Releve.Text)
+                     Assert.Equal("DUPONT", Ligne(Releve, 0)(3))
+                 End Sub)
+    End Sub
 End Class
