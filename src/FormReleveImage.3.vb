@@ -79,13 +79,12 @@ Partial Public Class FormReleveImage
                     Case Else
                         Lbl_DateDeces.ForeColor = Color.Red
                 End Select
-                ' While m_BolChargeDonnees is True, loading values into the form does not count as
-                ' a user edit. Clearing the field to empty never reaches this point, so it does
-                ' not set m_BolTombeModif.
-                If m_BolChargeDonnees = False Then
-                    m_BolTombeModif = True
-                    Btn_AjtModif.Enabled = True
-                End If
+            End If
+            ' While m_BolChargeDonnees is True, loading values into the form does not count as a
+            ' user edit. Clearing the field counts as one.
+            If m_BolChargeDonnees = False Then
+                m_BolTombeModif = True
+                Btn_AjtModif.Enabled = True
             End If
         Catch ex As Exception
             Str_Erreur = "Procedure FormReleveImage(Tbx_DateDeces_TextChanged); Erreur : " & ex.Message
@@ -174,10 +173,10 @@ Partial Public Class FormReleveImage
                     Case Else
                         Lbl_DateNais.ForeColor = Color.Red
                 End Select
-                If m_BolChargeDonnees = False Then
-                    m_BolTombeModif = True
-                    Btn_AjtModif.Enabled = True
-                End If
+            End If
+            If m_BolChargeDonnees = False Then
+                m_BolTombeModif = True
+                Btn_AjtModif.Enabled = True
             End If
         Catch ex As Exception
             Str_Erreur = "Procedure FormReleveImage(Tbx_DateNais_TextChanged); Erreur : " & ex.Message

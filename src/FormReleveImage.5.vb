@@ -381,9 +381,9 @@ Partial Public Class FormReleveImage
         Dim str_erreur As String = ""
 
         Try
-            If Not m_BolSupp Then
+            If Not m_BolSupp And Asc(e.KeyChar) <> 27 Then
                 ' Only digits are accepted, so the Enter character is also kept out once KeyDown
-                ' has saved.
+                ' has saved. Escape goes on to restore the old value.
                 If Char.IsDigit(e.KeyChar) = False Then e.Handled = True
             Else
                 If Asc(e.KeyChar) = 27 Then

@@ -285,21 +285,25 @@ Partial Public Class FormReleveImage
                 Exit Function
             End If
 
-            ' The existing file is deleted permanently, bypassing the recycle bin, before the new
-            ' one is written (IO.File.Delete: Mono's My.Computer.FileSystem.DeleteFile with these
-            ' options looks for a folder and fails).
+            ' The survey is written to a new file first, so a failed write leaves the existing
+            ' file as it was.
+            Dim Str_FichierNeuf As String = m_StrFichier & ".tmp"
+            If m_TypeReleve = M_DeclareConst.Cst_TypeCgw Then
+                M_Convert.ConvertCgwx2FileCgw(Str_FichierNeuf, m_XmlDocMwg, m_StrVersionCata)
+            ElseIf m_TypeReleve = M_DeclareConst.Cst_TypeCsv Then
+                M_Convert.ConvertCgwx2FileCgw(Str_FichierNeuf, m_XmlDocMwg, m_StrVersionCata)
+            Else
+                ' Any type other than the two constants is written as the raw XML document.
+                m_XmlDocMwg.Save(Str_FichierNeuf)
+            End If
+
+            ' The existing file is then deleted permanently, bypassing the recycle bin, and
+            ' replaced by the new one (IO.File.Delete: Mono's My.Computer.FileSystem.DeleteFile
+            ' with these options looks for a folder and fails).
             If Dir(m_StrFichier, FileAttribute.Archive).Length > 0 Then
                 IO.File.Delete(m_StrFichier)
             End If
-
-            If m_TypeReleve = M_DeclareConst.Cst_TypeCgw Then
-                M_Convert.ConvertCgwx2FileCgw(m_StrFichier, m_XmlDocMwg, m_StrVersionCata)
-            ElseIf m_TypeReleve = M_DeclareConst.Cst_TypeCsv Then
-                M_Convert.ConvertCgwx2FileCgw(m_StrFichier, m_XmlDocMwg, m_StrVersionCata)
-            Else
-                ' Any type other than the two constants is written as the raw XML document.
-                m_XmlDocMwg.Save(m_StrFichier)
-            End If
+            IO.File.Move(Str_FichierNeuf, m_StrFichier)
 
             ' Set only after the file is written. Every early Exit Function above leaves the
             ' default False.

@@ -20,7 +20,7 @@ Module M_CataLocal
             Str_Cheminsource = "//releve/tombes/tombe/info[@libelle='prenom']"
             mCreateElement(XmlElt_Racine, "prenoms/prenom", "prenoms", "prenom", XmlDoc_Mwg, Str_Cheminsource)
             Str_Cheminsource = "//releve/tombes/tombe/info[@libelle='lddeces']"
-            mCreateElement(XmlElt_Racine, "lieus/lieu", "lds", "ld", XmlDoc_Mwg, Str_Cheminsource)
+            mCreateElement(XmlElt_Racine, "lds/ld", "lds", "ld", XmlDoc_Mwg, Str_Cheminsource)
 
             ' The root is attached last. Its children already belong to XmlDoc_Local because they
             ' were created from it.
@@ -51,10 +51,9 @@ Module M_CataLocal
             For Each XmlElt_NoeudCible In XmlNdList_Source
                 Str_Valeur = LectureCData(XmlElt_NoeudCible)
                 If Str_Valeur.Length > 0 Then
-                    ' Matching is exact, case-sensitive text. The value sits in a double-quoted
-                    ' XPath literal, so a value holding a double quote makes SelectNodes throw,
-                    ' and the caught exception abandons the remaining source nodes.
-                    Str_Filtre = Str_FiltreCompare & "[.=" & Chr(34) & Str_Valeur & Chr(34) & "]"
+                    ' Matching is exact, case-sensitive text. The value is cut at its double quotes
+                    ' into double-quoted XPath literals joined by concat, each quote given as '"'.
+                    Str_Filtre = Str_FiltreCompare & "[.=concat(" & Chr(34) & Str_Valeur.Replace(Chr(34), Chr(34) & ",'" & Chr(34) & "'," & Chr(34)) & Chr(34) & ",'')]"
                     XmlNdLt_Compare = XmlElt_Compare.SelectNodes(Str_Filtre)
                     If XmlNdLt_Compare.Count = 0 Then
                         XmlElt_Element = XmlDoc_Compare.CreateElement(Str_NomElement)

@@ -33,8 +33,8 @@ Module M_Convert
                     ColInfo = "numtombe;famille;nom;prenom;nomconjoint;datenais;datedeces;age;numannee;dept;commune;notesindiv;notestombe".Split(";")
                     SRRd = New StreamReader(Str_Fichier, System.Text.Encoding.Default)
                     ' The first line is always consumed. It is stored as author and mail only when
-                    ' it splits into exactly two fields. An empty file throws at the Split, which
-                    ' leaves the empty survey with no tombe.
+                    ' it splits into exactly two fields. An empty file throws at the Split, and the
+                    ' conversion then fails.
                     Str_Ligne = SRRd.ReadLine 'Lecture de la premiere ligne (auteur ou tombe)
                     ColTmp = Str_Ligne.Split(";")
                     Int_NbChampCgw = ColTmp.Length
@@ -62,7 +62,7 @@ Module M_Convert
 
                             ' Columns from index 5 map to ColInfo(index - 5), so in an 18-field
                             ' line column 5 is numtombe and column 17 is notestombe. More than 18
-                            ' fields throws and stops the conversion. Fewer fields leave the last
+                            ' fields throws and the conversion fails. Fewer fields leave the last
                             ' infos unset.
                             For Int_Index1 = Int_TailleTabInfo To Int_NbChampCgw - 1
                                 M_XmlDocObvorio.MajInfoTombe(XmlElt_Tombe, ColInfo(Int_Index1 - Int_TailleTabInfo), ColTmp(Int_Index1))
@@ -84,13 +84,15 @@ Module M_Convert
                 End If
             End If
         Catch ex As Exception
+            BooStop = False
         Finally
+            If Not SRRd Is Nothing Then SRRd.Close()
             ConvertFileCgw2Cgwx = BooStop
         End Try
     End Function
 
     ''' <summary>
-    ''' Overwrites Str_Fichier. Each grave line repeats the five header fields and then the 13 grave
+    ''' Overwrites Str_Fichier, and throws when the writing fails. Each grave line repeats the five header fields and then the 13 grave
     ''' fields. This gives the 18-column layout that ConvertFileCgw2Cgwx reads back, so both field
     ''' lists must keep the same order.
     ''' </summary>
@@ -120,7 +122,7 @@ Module M_Convert
             Int_NbChamp = ColTab.Length
             If XmlElt_Entete Is Nothing Then
                 For Int_Index = 1 To Int_NbChamp - 1
-                    If Int_Index = 0 Then
+                    If Int_Index > 0 Then
                         Str_InfoEntete = Str_InfoEntete & ";"
                     End If
                 Next Int_Index
@@ -153,8 +155,11 @@ Module M_Convert
 
                 SRWrt.WriteLine(Str_InfoEntete & ";" & Str_LgTombe)
             Next
-            SRWrt.Close()
         Catch ex As Exception
+            ' Rethrown so the caller sees a failed save.
+            Throw
+        Finally
+            If Not SRWrt Is Nothing Then SRWrt.Close()
         End Try
     End Sub
 End Module

@@ -50,7 +50,8 @@ Module M_Date
                     End Select
                 Case 3
                     Str_OneTab = Str_Date2Tab(0).Split("-")
-                    If Str_OneTab.Length = 2 Then Str_Date2 = Str_OneTab(0) & "/" & Str_Date2Tab(1) & "/" & Str_Date2Tab(2)
+                    ' A day range keeps its last day.
+                    If Str_OneTab.Length = 2 Then Str_Date2 = Str_OneTab(1) & "/" & Str_Date2Tab(1) & "/" & Str_Date2Tab(2)
             End Select
             ' This is the only place the result becomes True.
             If CDate(Str_Date1) <= CDate(Str_Date2) Then Date1InfDate2 = True
@@ -94,7 +95,8 @@ Module M_Date
         Const Int_ResultatzToutesSaisies As Integer = -1  ' Date incohérente, annee ( 4 chiffres joints ) ou numéro du mois + année ( 6 chiffres joints )
         Const Int_valeurAnneeSupCourante As Integer = -3  ' Test sur l'année OK, mais elle est supérieure à l'année courante
         Const Int_DateFormgtorIncorrect As Integer = -2   ' Date incohérente, année supérieure à 4 chiffres ou inférieure 
-        ' The month/year fails IsDate once day 01 is put in front, for example month 13.
+        ' The month/year fails IsDate once day 01 is put in front, for example month 13, or a day
+        ' is past the end of its month, for example 31/04.
         Const Int_DateInexistante As Integer = -4
         Try
             Int_Etat = 0
@@ -212,6 +214,12 @@ Module M_Date
                     If Int_Etat = Int_ResultatOk Then
                         int_Annee = CInt(Tab_Str_Valeur(2))
                         If int_Annee > Year(Now) Then Int_Etat = Int_valeurAnneeSupCourante
+                    End If
+                    ' Each day, both ends of a range, must exist in that month.
+                    If Int_Etat = Int_ResultatOk Then
+                        For Each Str_Jour As String In Tab_Str_Valeur2
+                            If Not (IsDate(Str_Jour & "/" & Tab_Str_Valeur(1) & "/" & Tab_Str_Valeur(2))) Then Int_Etat = Int_DateInexistante
+                        Next
                     End If
                 Case Else
                     ' More than two "/" gives -1.

@@ -77,6 +77,12 @@ Public Class ReleveTests
                          Assert.Equal(If(Type_Ext.Item1 = 3, "<?xml", "Jean Dupont;jean@example.org"), File.ReadAllLines(Fichier)(0).Substring(0, If(Type_Ext.Item1 = 3, 5, 28)))
                          Ouvert.Close()
                      Next
+
+                     ' A save that fails leaves the file as it was.
+                     Dim Cgwx As String = Path.Combine(Dossier, "05_-_Gap.Cgwx"), Avant As String = File.ReadAllText(Cgwx)
+                     MajInfoTombe(CType(Releve.DocMwgXml.SelectSingleNode("//releve/tombes/tombe"), XmlElement), "notestombe", "Croix ]]> brisée")
+                     Assert.False(Releve.Save(""))
+                     Assert.Equal(Avant, File.ReadAllText(Cgwx))
                  End Sub)
     End Sub
 

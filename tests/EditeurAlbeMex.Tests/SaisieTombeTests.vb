@@ -35,7 +35,7 @@ Public Class SaisieTombeTests
     <Fact>
     Public Sub VoirModifierSupprimerEtNouvelleTombe()
         SurNouveauReleve(Sub(Releve)
-                             SaisirTombe(Releve, "1", "Dupont", "DUPONT", "Pierre")
+                             SaisirTombe(Releve, "1", "Dupont", "DUPONT", "Pierre", Nothing, "12/03/1900", "05/06/1970")
                              SaisirTombe(Releve, "2", "Arnaud", "ARNAUD", "Marie")
 
                              ' Simple click: the grave is shown, read-only.
@@ -46,10 +46,13 @@ Public Class SaisieTombeTests
                              Assert.Equal("Visualisation d'une tombe", Releve.Gb_Individu.Text)
 
                              ' Double click then a change of a single field, each of the fields
-                             ' that had no change handler, enables Valider and is written.
+                             ' that had no change handler and a date cleared, enables Valider and
+                             ' is written.
                              For Each Champ_Valeur As Tuple(Of Control, String, Integer) In {Tuple.Create(CType(Releve.Tbx_NumAnnee, Control), "1970", 9),
                                                                                           Tuple.Create(CType(Releve.Tbx_NotesIndiv, Control), "Maire", 12),
-                                                                                          Tuple.Create(CType(Releve.Cbx_NomConjoint, Control), "Martin", 5)}
+                                                                                          Tuple.Create(CType(Releve.Cbx_NomConjoint, Control), "Martin", 5),
+                                                                                          Tuple.Create(CType(Releve.Tbx_DateNais, Control), "", 6),
+                                                                                          Tuple.Create(CType(Releve.Tbx_DateDeces, Control), "", 7)}
                                  Releve.Lv_Tombes.Items(0).Selected = True
                                  Declencher(Releve.Lv_Tombes, "OnDoubleClick", EventArgs.Empty)
                                  Assert.Equal("Valider", Releve.Btn_AjtModif.Text)
@@ -134,6 +137,14 @@ Public Class SaisieTombeTests
                      Assert.Equal({"Arnaud", "Dupont"}, Releve.Cbx_Famille.Items.Cast(Of String)().OrderBy(Function(S) S).ToArray())
                      Assert.Equal({"ARNAUD", "DUPONT"}, Releve.Cbx_Nom.Items.Cast(Of String)().ToArray())
                      Assert.Equal({"Marie", "Pierre"}, Releve.Cbx_Prenoms.Items.Cast(Of String)().ToArray())
+
+                     ' A place of death met twice is listed once.
+                     For Each Tombe As XmlElement In Releve.DocMwgXml.SelectNodes("//releve/tombes/tombe")
+                         MajInfoTombe(Tombe, "lddeces", "Gap")
+                     Next
+                     Dim CataLocal As XmlDocument = Nothing
+                     IniLocalX(CataLocal, Releve.DocMwgXml)
+                     Assert.Equal(1, CataLocal.SelectNodes("//catalocal/lds/ld").Count)
                  End Sub)
     End Sub
 
@@ -164,6 +175,7 @@ Public Class SaisieTombeTests
                 Tuple.Create("3/1900", 1, "03/1900"), Tuple.Create("1900", 1, "1900"),
                 Tuple.Create("?1900", 1, "?1900"), Tuple.Create("CA 3/1900", 1, "ca03/1900"),
                 Tuple.Create("10-12/05/1900", 1, "10-12/05/1900"), Tuple.Create("13/1900", -4, "13/1900"),
+                Tuple.Create("31/04/1900", -4, "31/04/1900"), Tuple.Create("28-30/02/2000", -4, "28-30/02/2000"),
                 Tuple.Create("x/1900", -1, "0x/1900"), Tuple.Create("1/2/3/1900", -1, "1/2/3/1900"),
                 Tuple.Create("850", -2, "?850"), Tuple.Create("12/03/19000", -2, "12/03/19000"),
                 Tuple.Create(CStr(Year(Now) + 1), -3, CStr(Year(Now) + 1))}
@@ -182,6 +194,7 @@ Public Class SaisieTombeTests
         Assert.True(Date1InfDate2("30/04/1900", "04/1900", Erreur))
         Assert.True(Date1InfDate2("?1880", "ca1950", Erreur))
         Assert.True(Date1InfDate2("10-12/05/1900", "11/05/1900", Erreur))
+        Assert.True(Date1InfDate2("11/05/1900", "10-12/05/1900", Erreur))
         Assert.False(Date1InfDate2("1901", "12/1900", Erreur))
         Assert.False(Date1InfDate2("02/03/1900", "01/03/1900", Erreur))
         Assert.Equal("", Erreur)
@@ -218,6 +231,17 @@ Public Class SaisieTombeTests
                              Releve.Cbx_Prenoms.Text = "Jeanne"
                              Declencher(Releve.Cbx_Prenoms, "OnKeyPress", New KeyPressEventArgs(ChrW(27)))
                              Assert.Equal("Jean", Releve.Cbx_Prenoms.Text)
+
+                             ' Escape in the year, a field that takes digits only, restores it too.
+                             Saisir(Releve.Tbx_NumAnnee, "1970")
+                             Releve.Tbx_Age.Focus()
+                             Pomper()
+                             Releve.Tbx_NumAnnee.Focus()
+                             Pomper()
+                             Releve.Tbx_NumAnnee.Text = "19"
+                             Declencher(Releve.Tbx_NumAnnee, "OnKeyDown", New KeyEventArgs(Keys.Escape))
+                             Declencher(Releve.Tbx_NumAnnee, "OnKeyPress", New KeyPressEventArgs(ChrW(27)))
+                             Assert.Equal("1970", Releve.Tbx_NumAnnee.Text)
 
                              Dim Lettre As New KeyPressEventArgs("a"c), Chiffre As New KeyPressEventArgs("5"c)
                              Declencher(Releve.Tbx_NumAnnee, "OnKeyPress", Lettre)
