@@ -14,7 +14,7 @@ Partial Public Class FormReleveImage
         Dim LstFich() As String
         Try
             ' The list is cleared before the folder is read, so a missing or unreadable folder
-            ' leaves it empty and the exception is dropped without a message.
+            ' leaves it empty; that is reported unless no folder is set.
             Lv.Items.Clear()
             LstFich = IO.Directory.GetFiles(Str_Repertoire)
             If LstFich.Length > 0 Then
@@ -37,7 +37,7 @@ Partial Public Class FormReleveImage
                 Lv_Image.AutoResizeColumns(ColumnHeaderAutoResizeStyle.HeaderSize)
             End If
         Catch ex As Exception
-
+            If Str_Repertoire.Length > 0 Then MsgBox("Procedure FormReleveImage(mRefreshListImage); Erreur : " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
     'Apres redimensionnement de l'écran
@@ -67,7 +67,6 @@ Partial Public Class FormReleveImage
 
         Dim str_Fichier As String = ""
         Dim str_erreur As String = ""
-        Dim x As IO.FileStream
 
         Try
             ' Resetting the zoom first means any ValueChanged redraw it raises still finds the
@@ -89,15 +88,12 @@ Partial Public Class FormReleveImage
 
             If Lv_Image.SelectedItems.Count > 0 Then
                 str_Fichier = CType(Lv_Image.SelectedItems(0).Tag, String)
-                ' Read through a stream that is closed right after, so the file is not kept open
-                ' while the picture is shown.
-                x = New IO.FileStream(str_Fichier, IO.FileMode.Open, IO.FileAccess.Read)
-                m_Image = Image.FromStream(x)
+                ' Read into memory, so the file is not kept open while the picture is shown, and
+                ' the stream the picture reads from lives as long as it does.
+                m_Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(str_Fichier)))
                 ' The box shows a clone, which rotation replaces. m_Image keeps the picture as
                 ' read and is what zoom passes to mAffichePhoto.
                 Pb_Image.Image = m_Image.Clone
-                x.Close()
-                x = Nothing
 
                 Hsb_1.Maximum = 100
                 Vsb_1.Maximum = 100
@@ -520,7 +516,10 @@ Partial Public Class FormReleveImage
             Else
                 bm.RotateFlip(RotateFlipType.Rotate270FlipNone)
             End If
+            ' The picture replaced is released once the box no longer shows it.
+            Dim Img_Remplacee As Image = Pb_Image.Image
             Pb_Image.Image = bm
+            Img_Remplacee.Dispose()
             Pb_Image.Refresh()
 
             ' m_IntRotateFlipImage has already been moved by the button handler, so each case

@@ -42,7 +42,11 @@ Partial Public Class FormReleveImage
                     Dim dr As New Rectangle(0, 0, BmpZoom.Width, BmpZoom.Height)
                     dfx.DrawImage(ImageX, dr, 0, 0, ImageX.Width, ImageX.Height, GraphicsUnit.Pixel)
                     dfx.Dispose()
+                    Bmpobj.Dispose()
+                    ' The picture replaced is released once the box no longer shows it.
+                    Dim Img_Remplacee As Image = Pb_Image.Image
                     Pb_Image.Image = BmpZoom
+                    If Img_Remplacee IsNot Nothing Then Img_Remplacee.Dispose()
 
                     Pb_Image.Refresh()
                 End If
