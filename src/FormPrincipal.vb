@@ -93,15 +93,12 @@ Public Class FormPrincipal
                     m_FormReleve.LoadCgwx(CheminFichier, str_Erreur)
                     Bool_Charge = True
                 End If
-                ' On a load error the child is neither shown nor closed; the message is displayed
-                ' once in Finally.
-                If str_Erreur.Length = 0 Then
-                    If Bool_Charge Then
-                        m_FormReleve.Show()
-                    Else
-                        m_FormReleve.Close()
-                        m_FormReleve = Nothing
-                    End If
+                ' On a load error the child is closed; the message is displayed once in Finally.
+                If str_Erreur.Length = 0 And Bool_Charge Then
+                    m_FormReleve.Show()
+                Else
+                    m_FormReleve.Close()
+                    m_FormReleve = Nothing
                 End If
             End If
         Catch ex As Exception
@@ -387,13 +384,11 @@ Public Class FormPrincipal
                         m_FormReleve.LoadCgwx(Str_CheminFichier, Str_Erreur)
                         Bool_OK = True
                     End If
-                    If Str_Erreur.Length = 0 Then
-                        If Bool_OK Then
-                            m_FormReleve.Show()
-                        Else
-                            m_FormReleve.Close()
-                            m_FormReleve = Nothing
-                        End If
+                    If Str_Erreur.Length = 0 And Bool_OK Then
+                        m_FormReleve.Show()
+                    Else
+                        m_FormReleve.Close()
+                        m_FormReleve = Nothing
                     End If
                 End If
             End If

@@ -57,14 +57,14 @@ Public Class FormPropApp
             StrAuteur = Tbx_Auteur.Text
             StrMail = Tbx_Mail.Text
 
-            ' SauveParam rethrows. On failure Close is skipped and the dialog stays open with the
-            ' entered values.
+            ' SauveParam rethrows. On failure Close is skipped, the error is shown and the dialog
+            ' stays open with the entered values.
             SauveParam(m_StrCheminConfig, StrRepSauveg, StrRepImage, m_LngHauteurImage, StrAuteur, StrMail)
 
             ' Fermeture de la fenêtre
             Me.Close()
         Catch ex As Exception
-
+            MsgBox("Procedure FormPropApp(Btn_Valider_Click); Erreur : " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 

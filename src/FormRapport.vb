@@ -14,8 +14,7 @@ Public Class FormRapport
         Set(ByVal value As XmlDocument)
             Try
                 m_XmlDocMwg = value
-                ' A failed read is caught inside mConnectXml2Ds, so the field keeps the new
-                ' document even when no data was loaded.
+                ' A failed read is rethrown by mConnectXml2Ds, so the field is then cleared.
                 mConnectXml2Ds(m_XmlDocMwg)
             Catch ex As Exception
                 m_XmlDocMwg = Nothing
@@ -50,6 +49,7 @@ Public Class FormRapport
             Next
             FormReleveBindingSource.DataMember = "tombe"
         Catch ex As Exception
+            Throw
         End Try
     End Sub
     Private Sub mt()

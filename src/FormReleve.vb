@@ -213,20 +213,23 @@ Public Class FormReleve
     End Sub
     Sub Save()
         Try
-            ' The existing file is deleted permanently, without going to the recycle bin, before
-            ' the new content is written.
+            ' The Cgw and Csv types are both written by ConvertCgwx2FileCgw together with the
+            ' catalogue version. Any other type value is saved as the XML document unchanged. The
+            ' survey goes to a new file first, so a failed write leaves the existing file as it was.
+            Dim Str_FichierNeuf As String = m_StrFichier & ".tmp"
+            If m_TypeReleve = M_DeclareConst.Cst_TypeCgw Then
+                M_Convert.ConvertCgwx2FileCgw(Str_FichierNeuf, m_XmlDocMwg, m_StrVersionCata)
+            ElseIf m_TypeReleve = M_DeclareConst.Cst_TypeCsv Then
+                M_Convert.ConvertCgwx2FileCgw(Str_FichierNeuf, m_XmlDocMwg, m_StrVersionCata)
+            Else
+                m_XmlDocMwg.Save(Str_FichierNeuf)
+            End If
+            ' The existing file is then deleted permanently, without going to the recycle bin, and
+            ' replaced by the new one.
             If Dir(m_StrFichier, FileAttribute.Archive).Length > 0 Then
                 My.Computer.FileSystem.DeleteFile(m_StrFichier, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
             End If
-            ' The Cgw and Csv types are both written by ConvertCgwx2FileCgw together with the
-            ' catalogue version. Any other type value is saved as the XML document unchanged.
-            If m_TypeReleve = M_DeclareConst.Cst_TypeCgw Then
-                M_Convert.ConvertCgwx2FileCgw(Me.m_StrFichier, m_XmlDocMwg, m_StrVersionCata)
-            ElseIf m_TypeReleve = M_DeclareConst.Cst_TypeCsv Then
-                M_Convert.ConvertCgwx2FileCgw(Me.m_StrFichier, m_XmlDocMwg, m_StrVersionCata)
-            Else
-                m_XmlDocMwg.Save(Me.m_StrFichier)
-            End If
+            IO.File.Move(Str_FichierNeuf, m_StrFichier)
 
             m_StrTitre = m_StrFichier
             Me.Text = "Feuille de relevé - " & m_StrTitre
@@ -239,7 +242,8 @@ Public Class FormReleve
                 M_XmlParam.SauveParam(m_StrCheminConfig, m_StrRepSauvegarde, m_StrRepImage, m_LngHauteurImage, m_StrAuteur, m_StrMailAuteur)
             End If
         Catch ex As System.Exception
-
+            ' A failed write leaves m_BolChangesReleve set, so FormClosing keeps the form open.
+            MsgBox("Procedure FormReleve(Save); Erreur : " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
     ''' <summary>
@@ -290,6 +294,8 @@ Public Class FormReleve
             End If
         Catch ex As Exception
 
+        Finally
+            F_Prop.Dispose()
         End Try
 
     End Sub
@@ -380,7 +386,8 @@ Public Class FormReleve
             ' without saving in the properties dialog.
             If m_BolQuitterSansSauvegarder = False And m_BolChangesReleve = True Then
                 Typ_Rep = MsgBox("Voulez-vous enregistrer ce relevé ?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question)
-                ' Cancel, or closing the save dialog without a file name, keeps the form open.
+                ' Cancel, closing the save dialog without a file name, or a failed save keeps the
+                ' form open.
                 If Typ_Rep = MsgBoxResult.Cancel Then
                     e.Cancel = True
                 ElseIf Typ_Rep = MsgBoxResult.Yes Then
@@ -398,11 +405,13 @@ Public Class FormReleve
                             ' type constants that Save tests.
                             m_TypeReleve = F_Save.FilterIndex
                             Me.Save()
+                            e.Cancel = m_BolChangesReleve
                         Else
                             e.Cancel = True
                         End If
                     Else
                         Me.Save()
+                        e.Cancel = m_BolChangesReleve
                     End If
 
                 End If
@@ -1089,10 +1098,10 @@ Public Class FormReleve
                     Case Else
                         Lbl_DateDeces.ForeColor = Color.Red
                 End Select
-                If m_BolChargeDonnees = False Then
-                    m_BolTombeModif = True
-                    Btn_AjtModif.Enabled = True
-                End If
+            End If
+            If m_BolChargeDonnees = False Then
+                m_BolTombeModif = True
+                Btn_AjtModif.Enabled = True
             End If
         Catch ex As System.Exception
 
@@ -1122,7 +1131,7 @@ Public Class FormReleve
         Try
             Str_Date = sender.Text
             If Str_Date.Length = 0 Then
-
+                Lbl_DateNais.ForeColor = Color.Black
             Else
                 Lbl_DateNais.ForeColor = Color.Black
                 Int_CoherenceDate = M_Date.CoherenceDate(Str_Date)
@@ -1132,10 +1141,10 @@ Public Class FormReleve
                     Case Else
                         Lbl_DateNais.ForeColor = Color.Red
                 End Select
-                If m_BolChargeDonnees = False Then
-                    m_BolTombeModif = True
-                    Btn_AjtModif.Enabled = True
-                End If
+            End If
+            If m_BolChargeDonnees = False Then
+                m_BolTombeModif = True
+                Btn_AjtModif.Enabled = True
             End If
         Catch ex As System.Exception
 
@@ -1312,9 +1321,9 @@ Public Class FormReleve
             Dim Str_TabNomSaisieCtrl() As String = Str_NomSaisieCtrl.Split(";")
             ' The two filter lists are read at the same position as the field lists. A catalogue
             ' lookup happens only where both hold a non-empty entry at that position.
-            Dim Str_élémentFiltreTitre As String = ";;;;;;;;;;;;depts;communes;;"
+            Dim Str_élémentFiltreTitre As String = ";;;;;;;;;depts;communes;;"
             Dim Str_TabelementFiltreTitre() As String = Str_élémentFiltreTitre.Split(";")
-            Dim Str_élémentFiltreAttribut As String = ";;;;;;;;;;;;dept;commune;;"
+            Dim Str_élémentFiltreAttribut As String = ";;;;;;;;;dept;commune;;"
             Dim Str_TabElémentFiltreAttribut() As String = Str_élémentFiltreAttribut.Split(";")
 
             For Int_I = 0 To Str_TabNomSaisieXmlCtrl.Length - 1
@@ -1328,7 +1337,7 @@ Public Class FormReleve
                     If Xnl_ListeFin.Count > 0 Then
                         Int_J = 0
                         Bol_Trouve = False
-                        Do Until Int_J >= Xnl_ListeFin.Count - 1 Or Bol_Trouve = True
+                        Do Until Int_J >= Xnl_ListeFin.Count Or Bol_Trouve = True
                             Xel_Libelle = DirectCast(Xnl_ListeFin.Item(Int_J), Xml.XmlElement)
                             Str_TextCtrl = M_Divers.LectureCData(Xel_Libelle)
                             If Str_Valeur = Str_TextCtrl Then

@@ -307,6 +307,7 @@ Partial Public Class FormReleveImage
 
         Dim Str_Date1 As String = ""
         Dim Str_Date2 As String = ""
+        Dim Ctrl_Saisie As Control = Tlp_Individu
 
         Try
 
@@ -324,8 +325,11 @@ Partial Public Class FormReleveImage
 
             End If
 
-            'Refuse le point-virgule, séparateur des fichiers Cgw et Csv, dans tous les champs
-            If Not mTestPointVirgule(Tlp_Individu, Str_Erreur) Then Exit Try
+            'Refuse le point-virgule, séparateur des fichiers Cgw et Csv, dans tous les champs, et place le focus sur le champ qui le contient
+            If Not mTestPointVirgule(Ctrl_Saisie, Str_Erreur) Then
+                Ctrl_Saisie.Focus()
+                Exit Try
+            End If
 
             'Verifie que les dates soient saisies conformément
             If Str_Date1.Length > 0 And CoherenceDate(Str_Date1) <> 1 Then
@@ -388,6 +392,7 @@ Partial Public Class FormReleveImage
 
                 If Str_Value.IndexOf(";") > -1 Then
                     Bol_Result = False
+                    Ctrl = Ctrl.Controls(Tbl_Ctrl(Inx))
                 Else
                     Inx = Inx + 1
                 End If

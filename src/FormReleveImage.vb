@@ -427,6 +427,8 @@ Partial Public Class FormReleveImage
 
         Catch ex As Exception
             Str_Erreur = "Procedure FormReleveImage(ShowPropReleve); Erreur : " & ex.Message
+        Finally
+            WithFormPropReleve.Dispose()
         End Try
     End Sub
 

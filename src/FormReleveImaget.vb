@@ -468,8 +468,6 @@ Partial Public Class FormReleveImage
                                 Me.SplitContainer1.Panel2.Controls("Tpl_Releve").Controls("Gb_Individu").Text = "Edition du relevé de la tombe"
                                 ' On place le champ "CBX_Nom" dans le focus
                                 Me.Cbx_Nom.Focus()
-                                'On réinitialise la note booléenne de Chargement des données. On n'est plus dans une phase d'initialisation
-                                m_BolChargeDonnees = False
                                 'On réinitialise le mode ajout à FALSE
                                 m_BolModeAjout = False
                             End If
@@ -487,6 +485,8 @@ Partial Public Class FormReleveImage
         Catch ex As Exception
             strErreur = "Procedure FormReleveImage(Lv_Tombes_DoubleClick); Erreur : " + ex.Message
         Finally
+            'On réinitialise la note booléenne de Chargement des données, même après une erreur. On n'est plus dans une phase d'initialisation
+            m_BolChargeDonnees = False
             If strErreur.Length > 0 Then
                 MsgBox(strErreur, MsgBoxStyle.Critical)
             End If
