@@ -4,7 +4,7 @@ Module M_Convert
 
     ''' <summary>
     ''' Reads a semicolon-separated list in the system ANSI code page into a new survey document.
-    ''' XmlDoc is Nothing when the file does not exist.
+    ''' XmlDoc is Nothing when the file does not exist. Returns False when a line cannot be read.
     ''' </summary>
     Public Function ConvertFileCgw2Cgwx(ByVal Str_Fichier As String, ByRef XmlDoc As XmlDocument) As Boolean
         Dim Int_Index1 As Integer
@@ -92,9 +92,9 @@ Module M_Convert
     End Function
 
     ''' <summary>
-    ''' Overwrites Str_Fichier, and throws when the writing fails. Each grave line repeats the five header fields and then the 13 grave
-    ''' fields. This gives the 18-column layout that ConvertFileCgw2Cgwx reads back, so both field
-    ''' lists must keep the same order.
+    ''' Overwrites Str_Fichier, and throws when the writing fails. Each grave line repeats the five
+    ''' header fields and then the 13 grave fields. This gives the 18-column layout that
+    ''' ConvertFileCgw2Cgwx reads back, so both field lists must keep the same order.
     ''' </summary>
     Public Sub ConvertCgwx2FileCgw(ByVal Str_Fichier As String, ByRef XmlDoc As XmlDocument, ByVal Str_VersionCata As String)
         Dim Int_Index As Integer
