@@ -1,4 +1,0 @@
-Partial Class FormReleveImage
-    Inherits System.Windows.Forms.Form
-
-End Class
