@@ -6,7 +6,7 @@ Partial Public Class FormReleveImage
     ''' Errors are returned in Str_Erreur, which is left unchanged on success. Nothing happens when
     ''' ImageOriginale is Nothing.
     ''' </summary>
-    Private Sub mAffichePhoto(ByRef ImageOriginale As Image, ByVal Dcm_ZoomInitial As Decimal, ByVal Dcm_NouveauZoom As Decimal, ByVal m_IntRotateFlipImage As Integer, ByRef Str_Erreur As String)
+    Private Sub mAffichePhoto(ByRef ImageOriginale As Image, ByVal Dcm_ZoomInitial As Decimal, ByVal Dcm_NouveauZoom As Decimal, ByVal Int_RotateFlipImage As Integer, ByRef Str_Erreur As String)
         Try
             If ImageOriginale Is Nothing = False Then
                 ' Equal zooms skip the rebuild. The bitmap already in Pb_Image is repainted as is,
@@ -18,7 +18,7 @@ Partial Public Class FormReleveImage
                     ' unrotated. Values 1, 2 and 3 are clockwise quarter turns, and other values
                     ' leave the copy unrotated.
                     Dim Bmpobj As New Bitmap(ImageOriginale)
-                    Select Case m_IntRotateFlipImage
+                    Select Case Int_RotateFlipImage
                         Case 0
                             Bmpobj.RotateFlip(System.Drawing.RotateFlipType.RotateNoneFlipNone)
                         Case 1
@@ -76,14 +76,14 @@ Partial Public Class FormReleveImage
                 tH = Pb_Image.Height
 
 
-                Dim XMpg_Soure = New Rectangle(iX, iY, tW, tH)
+                Dim Rect_Source = New Rectangle(iX, iY, tW, tH)
                 ' This draws straight on the control surface, so the next Paint of Pb_Image
                 ' replaces this view.
                 Dim g As Graphics = Pb_Image.CreateGraphics()
 
                 ' Paint image
 
-                g.DrawImage(Pb_Image.Image, rx1, XMpg_Soure, GraphicsUnit.Pixel)
+                g.DrawImage(Pb_Image.Image, rx1, Rect_Source, GraphicsUnit.Pixel)
 
                 g.Dispose()
 

@@ -220,7 +220,7 @@ Partial Public Class FormReleveImage
         Dim Ctrl As Control
         Dim str_Xpath As String = ""
         Dim xmlel_Node As XmlElement
-        Dim lng_input As Integer
+        Dim Int_DernierItem As Integer
         Dim str_DeptAvantAjout As String = ""
         Dim TombeElement As XmlElement
         Dim TombesElement As XmlElement
@@ -269,9 +269,9 @@ Partial Public Class FormReleveImage
 
                         ' Index of the last item in the refreshed list. It is -1 when the list is
                         ' empty, which skips EnsureVisible.
-                        lng_input = Lv_Tombes.Items.Count - 1
-                        Lbl_NbTombes.Text = "Liste des tombes (" & CStr(lng_input + 1) & ")"
-                        If lng_input > -1 Then Lv_Tombes.EnsureVisible(lng_input)
+                        Int_DernierItem = Lv_Tombes.Items.Count - 1
+                        Lbl_NbTombes.Text = "Liste des tombes (" & CStr(Int_DernierItem + 1) & ")"
+                        If Int_DernierItem > -1 Then Lv_Tombes.EnsureVisible(Int_DernierItem)
 
                     End If
                 Else
@@ -501,7 +501,7 @@ Partial Public Class FormReleveImage
     ''' Turns the displayed picture a quarter turn and carries the scroll position over to the new
     ''' orientation.
     ''' </summary>
-    Private Sub mRotationPhoto(ByVal m_BolRotateFlipImageDroite As Boolean, ByRef Str_Erreur As String)
+    Private Sub mRotationPhoto(ByVal Bol_RotationDroite As Boolean, ByRef Str_Erreur As String)
 
         Dim bm As Bitmap
         Dim valTemp As Integer
@@ -511,7 +511,7 @@ Partial Public Class FormReleveImage
             ' while m_Image stays as loaded.
             bm = New Bitmap(Pb_Image.Image)
 
-            If m_BolRotateFlipImageDroite Then
+            If Bol_RotationDroite Then
                 bm.RotateFlip(RotateFlipType.Rotate90FlipNone)
             Else
                 bm.RotateFlip(RotateFlipType.Rotate270FlipNone)
@@ -527,7 +527,7 @@ Partial Public Class FormReleveImage
             ' rescales between their ranges. The cases alternate between mirroring the new values
             ' against Maximum and copying them straight. Example with both ranges 0..100, H=30 and
             ' V=20, turning clockwise into case 0: V becomes 100-30=70 and H becomes 100-20=80.
-            If m_BolRotateFlipImageDroite Then
+            If Bol_RotationDroite Then
                 'dans le sens des aiguilles
                 Select Case m_IntRotateFlipImage
                     Case 0

@@ -58,7 +58,7 @@ Partial Public Class FormReleveImage
     'Création de la ligne Sub qui permet de définir la procédure traitant l'événement lié au ListView
     Private Sub Lv_Tombes_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Lv_Tombes.Enter
 
-        Dim MsgboxResult As MsgBoxResult
+        Dim Rep As MsgBoxResult
 
         Dim StrErreur As String = ""
         Try
@@ -70,7 +70,7 @@ Partial Public Class FormReleveImage
 
                 'La variable m_BolAnnuleLv, qui est envoyé par défaut lors de la création du Lv_Tombes, annule la procédure SelectIndexChange que crééra le clique sur le Lv_Tombes
                 m_BolAnnuleLv = True
-                MsgboxResult = MsgBox("Vous avez modifié la tombe courante." & ControlChars.NewLine & _
+                Rep = MsgBox("Vous avez modifié la tombe courante." & ControlChars.NewLine & _
                                       "Si vous continuez, vous allez perdre les modifications en cours." & ControlChars.NewLine & _
                                       ControlChars.NewLine & _
                                       "Voulez-vous continuer ?", _
@@ -78,7 +78,7 @@ Partial Public Class FormReleveImage
 
 
                 'Si le message box est répondu par Oui
-                If MsgboxResult = MsgBoxResult.Yes Then
+                If Rep = MsgBoxResult.Yes Then
 
                     'La procédure SelectIndexChange est activée au clique du Lv_Tombes
                     m_BolAnnuleLv = False
@@ -474,7 +474,7 @@ Partial Public Class FormReleveImage
         Dim Item As ListViewItem
         Dim XmlElt_Tombe As XmlElement
         Dim i As Integer
-        Dim Str_Erreur2 As String = ""
+        Dim Str_Valeur As String = ""
         Dim StrArrayReleve As String()
         Dim StrArrayTlp As String()
         Dim Ctrl_Tlp As Control
@@ -512,8 +512,8 @@ Partial Public Class FormReleveImage
                             ' Tlp_Individu makes this Nothing and the loop fails.
                             Ctrl_Tlp = Me.SplitContainer1.Panel2.Controls("Tpl_Releve").Controls("Gb_Individu").Controls("Tlp_Individu")
 
-                            M_XmlDocObvorio.LectureInfo(XmlElt_Tombe, StrArrayReleve(i), Str_Erreur2)
-                            If Str_Erreur2.Length = 0 Then
+                            M_XmlDocObvorio.LectureInfo(XmlElt_Tombe, StrArrayReleve(i), Str_Valeur)
+                            If Str_Valeur.Length = 0 Then
                                 Ctrl_Tlp.Controls.Item(StrArrayTlp(i)).Text = " "
                             Else
                                 'Alors, on remet à vide tous les Cbx de l'Indiv pour ne pas avoir le problème d'affichage d'un autre indiv ancien
@@ -526,8 +526,8 @@ Partial Public Class FormReleveImage
                             End If
 
                             ' Whatever the branch above wrote, the control ends with the text
-                            ' returned through Str_Erreur2.
-                            Ctrl_Tlp.Controls.Item(StrArrayTlp(i)).Text = Str_Erreur2
+                            ' returned through Str_Valeur.
+                            Ctrl_Tlp.Controls.Item(StrArrayTlp(i)).Text = Str_Valeur
 
                             If Not (StrArrayReleve(i) = "deptdeces") And Not (StrArrayReleve(i) = "deptnais") Then
                                 m_BolCompleteCbx = True

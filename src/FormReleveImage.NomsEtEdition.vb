@@ -372,10 +372,10 @@ Partial Public Class FormReleveImage
         Dim strErreur As String = ""
         Dim bolConfirmChangement As Boolean
         Dim rep As MsgBoxResult
-        Dim NetInfo As Windows.Forms.Control
+        Dim Ctrl_Tlp As Windows.Forms.Control
         Dim IndexRecord As Integer
         Dim itm As ListViewItem
-        Dim FlagTombe As Xml.XmlElement
+        Dim XmlElt_Tombe As Xml.XmlElement
         Dim Str_Infos() As String
         Dim Str_Fields() As String
         Dim strValue As String = ""
@@ -408,9 +408,9 @@ Partial Public Class FormReleveImage
                         m_IntInxEditTombe = itm.Tag
                         ' If no tombe has that inx, nothing is loaded, but the modified flag is
                         ' still cleared below.
-                        FlagTombe = CType(m_XmlDocMwg.SelectSingleNode("//releve/tombes/tombe[@inx='" & m_IntInxEditTombe & "']"), Xml.XmlElement)
+                        XmlElt_Tombe = CType(m_XmlDocMwg.SelectSingleNode("//releve/tombes/tombe[@inx='" & m_IntInxEditTombe & "']"), Xml.XmlElement)
                         '
-                        If Not FlagTombe Is Nothing Then
+                        If Not XmlElt_Tombe Is Nothing Then
                             'Note booléenne Charge Données à TRUE
                             m_BolChargeDonnees = True
                             'Valorisation des Listes de champs fichier et écran
@@ -421,25 +421,25 @@ Partial Public Class FormReleveImage
                             Str_Infos = "Tbx_Tombe;Cbx_Famille;Cbx_Nom;Cbx_Prenoms;Cbx_NomConjoint;Tbx_DateNais;Tbx_DateDeces;Tbx_Age;Tbx_NumAnnee;Cbx_Dept;Cbx_Com;Tbx_NotesIndiv;Tbx_NotesTombe".Split(";")
                             'Récupération des données du XML vers le Formulaire
                             For IndexRecord = 0 To Str_Fields.Length - 1
-                                NetInfo = Me.SplitContainer1.Panel2.Controls("Tpl_Releve").Controls("Gb_Individu").Controls("Tlp_Individu")
-                                Call M_XmlDocObvorio.LectureInfo(FlagTombe, Str_Fields(IndexRecord), strValue)
+                                Ctrl_Tlp = Me.SplitContainer1.Panel2.Controls("Tpl_Releve").Controls("Gb_Individu").Controls("Tlp_Individu")
+                                Call M_XmlDocObvorio.LectureInfo(XmlElt_Tombe, Str_Fields(IndexRecord), strValue)
                                 ' Setting a different value first makes sure the assignment below
                                 ' really changes Text, so TextChanged fires even when the control
                                 ' already shows the stored value. An empty value goes " " then "",
                                 ' any other value goes "" then the value.
                                 If strValue.Length = 0 Then
-                                    NetInfo.Controls(Str_Infos(IndexRecord)).Text = " "
+                                    Ctrl_Tlp.Controls(Str_Infos(IndexRecord)).Text = " "
                                 Else
-                                    NetInfo.Controls(Str_Infos(IndexRecord)).Text = ""
+                                    Ctrl_Tlp.Controls(Str_Infos(IndexRecord)).Text = ""
                                 End If
                                 'Affectation des valeurs dans les champs
-                                NetInfo.Controls(Str_Infos(IndexRecord)).Focus()
+                                Ctrl_Tlp.Controls(Str_Infos(IndexRecord)).Focus()
                                 ' Completion is switched off while every field but the department
                                 ' is loaded, so only Cbx_Dept runs CompleteCbx on its loaded text.
                                 If Str_Fields(IndexRecord) <> "dept" Then
                                     m_BolCompleteCbx = False
                                 End If
-                                NetInfo.Controls(Str_Infos(IndexRecord)).Text = strValue
+                                Ctrl_Tlp.Controls(Str_Infos(IndexRecord)).Text = strValue
                                 If Str_Fields(IndexRecord) <> "dept" Then
                                     m_BolCompleteCbx = True
                                 End If
@@ -448,7 +448,7 @@ Partial Public Class FormReleveImage
                                     ' "dept" comes before "commune" in Str_Fields, so the commune
                                     ' list is rebuilt for the loaded department before the commune
                                     ' value is written into it.
-                                    mRefreshDeptCom(NetInfo.Controls(Str_Infos(IndexRecord)), Me.Cbx_Com, m_StrIdDept, m_StrDept, strErreur)
+                                    mRefreshDeptCom(Ctrl_Tlp.Controls(Str_Infos(IndexRecord)), Me.Cbx_Com, m_StrIdDept, m_StrDept, strErreur)
                                     If strErreur.Length > 0 Then
                                         ' Setting the loop variable to the length makes Next leave
                                         ' the loop, and the remaining fields are not loaded after

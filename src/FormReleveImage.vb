@@ -24,8 +24,8 @@ Partial Public Class FormReleveImage
         Get
             ' The code is padded to at least two characters and then only the last two are kept.
             ' For example, "5" and commune "Town" give "05 - Town".
-            Dim WithStr_Departement As String = m_StrDeptReleve.PadLeft(2, "0"c)
-            Return WithStr_Departement.Substring(WithStr_Departement.Length - 2) + " - " + m_StrCommuneReleve
+            Dim Str_Dept As String = m_StrDeptReleve.PadLeft(2, "0"c)
+            Return Str_Dept.Substring(Str_Dept.Length - 2) + " - " + m_StrCommuneReleve
         End Get
     End Property
 
@@ -117,7 +117,7 @@ Partial Public Class FormReleveImage
         End Get
         Set(value As XmlDocument)
             Try
-                Dim WithXmlElmRoot As XmlElement
+                Dim XmlElt_Racine As XmlElement
 
                 m_XmlDocCata = value
 
@@ -126,11 +126,11 @@ Partial Public Class FormReleveImage
                 ' m_StrVersionCata changes only when the root "catalogue" has a "version"
                 ' attribute. Otherwise the previous value stays and is still passed to the Cgw
                 ' conversion in Save.
-                WithXmlElmRoot = CType(m_XmlDocCata.SelectSingleNode("catalogue"), XmlElement)
-                If Not WithXmlElmRoot Is Nothing Then
-                    If WithXmlElmRoot.HasAttribute("version") = True Then
-                        m_StrVersionCata = WithXmlElmRoot.GetAttribute("version")
-                        WithXmlElmRoot = Nothing
+                XmlElt_Racine = CType(m_XmlDocCata.SelectSingleNode("catalogue"), XmlElement)
+                If Not XmlElt_Racine Is Nothing Then
+                    If XmlElt_Racine.HasAttribute("version") = True Then
+                        m_StrVersionCata = XmlElt_Racine.GetAttribute("version")
+                        XmlElt_Racine = Nothing
                     End If
                 End If
             Catch ex As Exception
@@ -157,7 +157,7 @@ Partial Public Class FormReleveImage
 #Region "methodes"
 
    Public Sub LoadCgwx(ByVal Str_Fichier As String, ByRef Str_Erreur As String)
-        Dim WithXmlElm As XmlElement
+        Dim XmlElt_Tombe As XmlElement
 
         Try
             m_XmlDocMwg = New XmlDocument
@@ -175,10 +175,10 @@ Partial Public Class FormReleveImage
             m_TypeReleve = M_DeclareConst.Cst_TypeCgwx
 
             'PBconflit
-            WithXmlElm = CType(m_XmlDocMwg.SelectSingleNode("//releve/tombes/tombe[@inx='0']"), XmlElement)
-            If Not WithXmlElm Is Nothing Then
-                M_XmlDocObvorio.LectureInfo(WithXmlElm, "conflit", m_StrConflit)
-                WithXmlElm = Nothing
+            XmlElt_Tombe = CType(m_XmlDocMwg.SelectSingleNode("//releve/tombes/tombe[@inx='0']"), XmlElement)
+            If Not XmlElt_Tombe Is Nothing Then
+                M_XmlDocObvorio.LectureInfo(XmlElt_Tombe, "conflit", m_StrConflit)
+                XmlElt_Tombe = Nothing
             End If
 
             'Lecture de l'auteur du fichier de releve pour lecture de mail de l'auteur
@@ -197,8 +197,8 @@ Partial Public Class FormReleveImage
     End Sub
 
     Public Function LoadCgw(ByVal Str_Fichier As String, ByRef Str_Erreur As String) As Boolean
-        Dim WithXmlElm As XmlElement
-        Dim WithBol_Ret As Boolean
+        Dim XmlElt_Tombe As XmlElement
+        Dim Bol_Retour As Boolean
 
         Try
             m_XmlDocMwg = Nothing
@@ -207,7 +207,7 @@ Partial Public Class FormReleveImage
             If Dir(Str_Fichier, FileAttribute.Archive).Length > 0 Then
                 ' The returned flag is the conversion result and becomes the function's return
                 ' value.
-                WithBol_Ret = M_Convert.ConvertFileCgw2Cgwx(Str_Fichier, m_XmlDocMwg)
+                Bol_Retour = M_Convert.ConvertFileCgw2Cgwx(Str_Fichier, m_XmlDocMwg)
                 M_XmlDocObvorio.RefreshList(Lv_Tombes, m_XmlDocMwg)
                 Lbl_NbTombes.Text = "Liste des tombes (" & CStr(Lv_Tombes.Items.Count) & ")"
             End If
@@ -216,10 +216,10 @@ Partial Public Class FormReleveImage
             m_TypeReleve = M_DeclareConst.Cst_TypeCgw
 
             'PBconflit
-            WithXmlElm = CType(m_XmlDocMwg.SelectSingleNode("//releve/tombes/tombe[@inx='0']"), XmlElement)
-            If Not WithXmlElm Is Nothing Then
-                M_XmlDocObvorio.LectureInfo(WithXmlElm, "conflit", m_StrConflit)
-                WithXmlElm = Nothing
+            XmlElt_Tombe = CType(m_XmlDocMwg.SelectSingleNode("//releve/tombes/tombe[@inx='0']"), XmlElement)
+            If Not XmlElt_Tombe Is Nothing Then
+                M_XmlDocObvorio.LectureInfo(XmlElt_Tombe, "conflit", m_StrConflit)
+                XmlElt_Tombe = Nothing
             End If
 
             'Lecture de l'auteur du fichier de releve pour lecture de mail de l'auteur
@@ -236,15 +236,15 @@ Partial Public Class FormReleveImage
             ' After a load failure the form holds no document.
             m_XmlDocMwg = Nothing
         End Try
-        Return WithBol_Ret
+        Return Bol_Retour
     End Function
 
     Public Sub Report()
 
         Try
-            Dim WithFormRapport As New FormRapport
-            WithFormRapport.DocMwgXml = m_XmlDocMwg
-            WithFormRapport.ShowDialog(Me)
+            Dim F_Rapport As New FormRapport
+            F_Rapport.DocMwgXml = m_XmlDocMwg
+            F_Rapport.ShowDialog(Me)
         Catch ex As Exception
         End Try
 
@@ -338,10 +338,10 @@ Partial Public Class FormReleveImage
     Public Sub ShowPropReleve(ByRef Str_Erreur As String)
         'Show propriétés du fichier de relevé
         'affiche seulement si le menu a été sélectionné sur le releve actif
-        Dim WithFormPropReleve As New FormPropReleve
+        Dim F_Prop As New FormPropReleve
 
         Try
-            With WithFormPropReleve
+            With F_Prop
                 .CatalogueXml = m_XmlDocCata
                 ' Each header field is read only while Str_Erreur is still empty. The first
                 ' failure stops the rest and the dialog is not shown.
@@ -428,21 +428,21 @@ Partial Public Class FormReleveImage
         Catch ex As Exception
             Str_Erreur = "Procedure FormReleveImage(ShowPropReleve); Erreur : " & ex.Message
         Finally
-            WithFormPropReleve.Dispose()
+            F_Prop.Dispose()
         End Try
     End Sub
 
     Private Function mLectureEntete(ByRef XmlDoc As XmlDocument, ByVal Str_Filtre As String, ByRef Str_Erreur As String) As String
-        Dim WithStr_Ret As String = ""
-        Dim WithXmlElmInfo As XmlElement
+        Dim Str_Retour As String = ""
+        Dim XmlElt_Info As XmlElement
 
         Try
             ' The XPath is built by concatenation, so Str_Filtre must not contain an apostrophe. A
             ' missing info element gives "" with no error.
-            WithXmlElmInfo = CType(XmlDoc.SelectSingleNode("//releve/entete/info[@libelle='" & Str_Filtre & "']"), XmlElement)
-            If Not WithXmlElmInfo Is Nothing Then
-                WithStr_Ret = M_Divers.LectureCData(WithXmlElmInfo)
-                WithXmlElmInfo = Nothing
+            XmlElt_Info = CType(XmlDoc.SelectSingleNode("//releve/entete/info[@libelle='" & Str_Filtre & "']"), XmlElement)
+            If Not XmlElt_Info Is Nothing Then
+                Str_Retour = M_Divers.LectureCData(XmlElt_Info)
+                XmlElt_Info = Nothing
             End If
 
         Catch ex As Exception
@@ -450,7 +450,7 @@ Partial Public Class FormReleveImage
         Finally
             ' Set in Finally, so the caller always gets a string. After a failure this is "", and
             ' the message is in Str_Erreur.
-            mLectureEntete = WithStr_Ret
+            mLectureEntete = Str_Retour
         End Try
     End Function
 

@@ -92,9 +92,9 @@ Module M_Date
         ' soit année, soit numéro de mois/année ( mois sur deux chiffres, année sur 4 chiffres)
         ' pour réussir le test, l'année doit être inférieure ou égale à l'année courante
         Const Int_ResultatOk As Integer = 1
-        Const Int_ResultatzToutesSaisies As Integer = -1  ' Date incohérente, annee ( 4 chiffres joints ) ou numéro du mois + année ( 6 chiffres joints )
+        Const Int_ResultatToutesSaisies As Integer = -1  ' Date incohérente, annee ( 4 chiffres joints ) ou numéro du mois + année ( 6 chiffres joints )
         Const Int_valeurAnneeSupCourante As Integer = -3  ' Test sur l'année OK, mais elle est supérieure à l'année courante
-        Const Int_DateFormgtorIncorrect As Integer = -2   ' Date incohérente, année supérieure à 4 chiffres ou inférieure 
+        Const Int_DateFormatIncorrect As Integer = -2   ' Date incohérente, année supérieure à 4 chiffres ou inférieure 
         ' The month/year fails IsDate once day 01 is put in front, for example month 13, or a day
         ' is past the end of its month, for example 31/04.
         Const Int_DateInexistante As Integer = -4
@@ -119,7 +119,7 @@ Module M_Date
                 Case 1
                     ' test pour l'année
                     If Tab_Str_Valeur(0).Length > 4 Then
-                        Int_Etat = Int_DateFormgtorIncorrect
+                        Int_Etat = Int_DateFormatIncorrect
                     Else
                         ' Padding with "????" and keeping the last four characters makes any year
                         ' shorter than four digits non-numeric. So "850" is rejected while "1900"
@@ -127,7 +127,7 @@ Module M_Date
                         Tab_Str_Valeur(0) = "????" & Tab_Str_Valeur(0)
                         Tab_Str_Valeur(0) = Tab_Str_Valeur(0).Substring(Tab_Str_Valeur(0).Length - 4)
                         If Not (IsNumeric(Tab_Str_Valeur(0))) Then
-                            Int_Etat = Int_DateFormgtorIncorrect
+                            Int_Etat = Int_DateFormatIncorrect
                         Else
                             Int_Etat = Int_ResultatOk
                         End If
@@ -138,7 +138,7 @@ Module M_Date
                     End If
                 Case 2
                     If Tab_Str_Valeur(1).Length > 4 Then
-                        Int_Etat = Int_DateFormgtorIncorrect
+                        Int_Etat = Int_DateFormatIncorrect
                     Else
                         ' The month is padded to two digits, so "5" gives "05". A longer month
                         ' keeps its last two digits, so "123" gives "23".
@@ -150,9 +150,9 @@ Module M_Date
                         ' A bad year gives -2. A bad month with a good year gives -1.
                         If Not (IsNumeric(Tab_Str_Valeur(0))) Or Not (IsNumeric(Tab_Str_Valeur(1))) Then
                             If Not (IsNumeric(Tab_Str_Valeur(1))) Then
-                                Int_Etat = Int_DateFormgtorIncorrect
+                                Int_Etat = Int_DateFormatIncorrect
                             Else
-                                Int_Etat = Int_ResultatzToutesSaisies
+                                Int_Etat = Int_ResultatToutesSaisies
                             End If
                         Else
                             Int_Etat = Int_ResultatOk
@@ -170,7 +170,7 @@ Module M_Date
                     End If
                 Case 3
                     If Tab_Str_Valeur(2).Length > 4 Then
-                        Int_Etat = Int_DateFormgtorIncorrect
+                        Int_Etat = Int_DateFormatIncorrect
                     Else
                         ' The day may be a range "d-d", and each end is padded to two digits. More
                         ' than one "-" gives -1.
@@ -181,9 +181,9 @@ Module M_Date
                                 Tab_Str_Valeur2(0) = Tab_Str_Valeur2(0).Substring(Tab_Str_Valeur2(0).Length - 2)
                                 If Not (IsNumeric(Tab_Str_Valeur2(0))) Or Not (IsNumeric(Tab_Str_Valeur(1))) Or Not (IsNumeric(Tab_Str_Valeur(2))) Then
                                     If Not (IsNumeric(Tab_Str_Valeur(2))) Then
-                                        Int_Etat = Int_DateFormgtorIncorrect
+                                        Int_Etat = Int_DateFormatIncorrect
                                     Else
-                                        Int_Etat = Int_ResultatzToutesSaisies
+                                        Int_Etat = Int_ResultatToutesSaisies
                                     End If
                                 Else
                                     Int_Etat = Int_ResultatOk
@@ -196,12 +196,12 @@ Module M_Date
                                 ' In a range, any non-numeric part, the year included, gives -1
                                 ' rather than -2.
                                 If Not (IsNumeric(Tab_Str_Valeur2(0))) Or Not (IsNumeric(Tab_Str_Valeur2(1))) Or Not (IsNumeric(Tab_Str_Valeur(1))) Or Not (IsNumeric(Tab_Str_Valeur(2))) Then
-                                    Int_Etat = Int_ResultatzToutesSaisies
+                                    Int_Etat = Int_ResultatToutesSaisies
                                 Else
                                     Int_Etat = Int_ResultatOk
                                 End If
                             Case Else
-                                Int_Etat = Int_ResultatzToutesSaisies
+                                Int_Etat = Int_ResultatToutesSaisies
                         End Select
                         ' The month and year are padded even when the day check failed, so the
                         ' rewritten value keeps the dd/mm/yyyy shape.
@@ -223,7 +223,7 @@ Module M_Date
                     End If
                 Case Else
                     ' More than two "/" gives -1.
-                    Int_Etat = Int_ResultatzToutesSaisies
+                    Int_Etat = Int_ResultatToutesSaisies
             End Select
             Str_Valeur = String.Join("/", Tab_Str_Valeur)
             If Bol_Ca Then
