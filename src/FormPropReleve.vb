@@ -288,9 +288,9 @@ Public Class FormPropReleve
 
   Private Sub Cbx_Commune_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Cbx_Commune.KeyDown
     Try
-      ' 8, 16 and 46 are Keys.Back, Keys.ShiftKey and Keys.Delete; while one of them is the last
-      ' key pressed, autocompletion is skipped so deleted characters are not put back at once.
-      If e.KeyValue = 8 Or e.KeyValue = 16 Or e.KeyValue = 46 Then
+      ' While Back, Shift or Delete is the last key pressed, autocompletion is skipped so deleted
+      ' characters are not put back at once.
+      If e.KeyValue = Keys.Back Or e.KeyValue = Keys.ShiftKey Or e.KeyValue = Keys.Delete Then
         m_BolSupp = True
       Else
         m_BolSupp = False
@@ -416,7 +416,7 @@ Public Class FormPropReleve
 
   Private Sub Cbx_Dept_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Cbx_Dept.KeyDown
     Try
-      If e.KeyValue = 8 Or e.KeyValue = 16 Or e.KeyValue = 46 Then
+      If e.KeyValue = Keys.Back Or e.KeyValue = Keys.ShiftKey Or e.KeyValue = Keys.Delete Then
         m_BolSupp = True
       Else
         m_BolSupp = False

@@ -582,10 +582,9 @@ Public Class FormReleve
     End Sub
     Private Sub Cbx_Com_KeyDown(sender As Object, e As KeyEventArgs) Handles Cbx_Com.KeyDown
         Try
-            ' 8, 16 and 46 are the key codes for Backspace, Shift and Delete. While m_BolSupp is
-            ' True, TextChanged skips auto-completion, so text the user deletes is not filled back
-            ' in.
-            If e.KeyValue = 8 Or e.KeyValue = 16 Or e.KeyValue = 46 Then
+            ' After Backspace, Shift or Delete, m_BolSupp is True and TextChanged skips
+            ' auto-completion, so text the user deletes is not filled back in.
+            If e.KeyValue = Keys.Back Or e.KeyValue = Keys.ShiftKey Or e.KeyValue = Keys.Delete Then
                 m_BolSupp = True
             Else
                 m_BolSupp = False
@@ -596,8 +595,8 @@ Public Class FormReleve
     End Sub
     Private Sub Cbx_Com_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Cbx_Com.KeyPress
         Try
-            ' 27 is Escape. It restores the text captured when the combo got focus.
-            If Asc(e.KeyChar) = 27 Then
+            ' Escape restores the text captured when the combo got focus.
+            If Asc(e.KeyChar) = Keys.Escape Then
                 sender.Text = m_StrOldValue
             End If
         Catch ex As System.Exception
@@ -633,7 +632,7 @@ Public Class FormReleve
     End Sub
     Private Sub Cbx_Dept_KeyDown(sender As Object, e As KeyEventArgs) Handles Cbx_Dept.KeyDown
         Try
-            If e.KeyValue = 8 Or e.KeyValue = 16 Or e.KeyValue = 46 Then
+            If e.KeyValue = Keys.Back Or e.KeyValue = Keys.ShiftKey Or e.KeyValue = Keys.Delete Then
                 m_BolSupp = True
             Else
                 m_BolSupp = False
@@ -644,7 +643,7 @@ Public Class FormReleve
     End Sub
     Private Sub Cbx_Dept_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Cbx_Dept.KeyPress
         Try
-            If Asc(e.KeyChar) = 27 Then
+            If Asc(e.KeyChar) = Keys.Escape Then
                 sender.Text = m_StrOldValue
             End If
         Catch ex As System.Exception
@@ -720,7 +719,7 @@ Public Class FormReleve
     End Sub
     Private Sub Cbx_Famille_KeyDown(sender As Object, e As KeyEventArgs) Handles Cbx_Famille.KeyDown
         Try
-            If e.KeyValue = 8 Or e.KeyValue = 16 Or e.KeyValue = 46 Then
+            If e.KeyValue = Keys.Back Or e.KeyValue = Keys.ShiftKey Or e.KeyValue = Keys.Delete Then
                 m_BolSupp = True
             Else
                 m_BolSupp = False
@@ -731,7 +730,7 @@ Public Class FormReleve
     End Sub
     Private Sub Cbx_Famille_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Cbx_Famille.KeyPress
         Try
-            If Asc(e.KeyChar) = 27 Then
+            If Asc(e.KeyChar) = Keys.Escape Then
                 sender.Text = m_StrOldValue
             End If
         Catch ex As System.Exception
@@ -774,7 +773,7 @@ Public Class FormReleve
     End Sub
     Private Sub Cbx_Nom_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Cbx_Nom.KeyPress
         Try
-            If Asc(e.KeyChar) = 27 Then
+            If Asc(e.KeyChar) = Keys.Escape Then
                 sender.Text = m_StrOldValue
             Else
                 ' Surnames are forced to upper case as they are typed. Escape is left alone so the
@@ -830,7 +829,7 @@ Public Class FormReleve
     End Sub
     Private Sub Cbx_Prenoms_KeyDown(sender As Object, e As KeyEventArgs) Handles Cbx_Prenoms.KeyDown
         Try
-            If e.KeyValue = 8 Or e.KeyValue = 16 Or e.KeyValue = 46 Then
+            If e.KeyValue = Keys.Back Or e.KeyValue = Keys.ShiftKey Or e.KeyValue = Keys.Delete Then
                 m_BolSupp = True
             Else
                 m_BolSupp = False
@@ -841,7 +840,7 @@ Public Class FormReleve
     End Sub
     Private Sub Cbx_Prenoms_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Cbx_Prenoms.KeyPress
         Try
-            If Asc(e.KeyChar) = 27 Then
+            If Asc(e.KeyChar) = Keys.Escape Then
                 sender.Text = m_StrOldValue
             End If
         Catch ex As System.Exception
@@ -915,7 +914,7 @@ Public Class FormReleve
     End Sub
     Private Sub Cbx_NomConjoint_KeyDown(sender As Object, e As KeyEventArgs) Handles Cbx_NomConjoint.KeyDown
         Try
-            If e.KeyValue = 8 Or e.KeyValue = 16 Or e.KeyValue = 46 Then
+            If e.KeyValue = Keys.Back Or e.KeyValue = Keys.ShiftKey Or e.KeyValue = Keys.Delete Then
                 m_BolSupp = True
             Else
                 m_BolSupp = False
@@ -926,7 +925,7 @@ Public Class FormReleve
     End Sub
     Private Sub Cbx_NomConjoint_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Cbx_NomConjoint.KeyPress
         Try
-            If Asc(e.KeyChar) = 27 Then
+            If Asc(e.KeyChar) = Keys.Escape Then
                 sender.Text = m_StrOldValue
             End If
         Catch ex As System.Exception

@@ -117,11 +117,9 @@ Partial Public Class FormReleveImage
             If Not m_BolQuitterSansSauvegarder And m_BolChangesReleve Then
 
                 'Si modif, demande si l'utilisateur veut sauvegarder le fichier alimenté
-                Rep = MsgBox("Voulez-vous enregistrer ce relevé ?", MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore + _
-                             MsgBoxStyle.Question)
+                Rep = MsgBox("Voulez-vous enregistrer ce relevé ?", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question)
 
-                ' OkCancel (1) plus AbortRetryIgnore (2) gives 3, the Yes/No/Cancel button set, so
-                ' Rep is Yes, No or Cancel. No falls through and the form closes without saving.
+                ' No falls through and the form closes without saving.
                 If Rep = MsgBoxResult.Cancel Then
 
                     ' Setting e.Cancel keeps the form open, so the user returns to the unsaved
@@ -463,12 +461,12 @@ Partial Public Class FormReleveImage
         Try
 
             'Accepte la saisie
-            If Asc(e.KeyChar) = 13 Then
+            If Asc(e.KeyChar) = Keys.Enter Then
                 ' Enter is already handled in KeyDown. Marking the character handled stops the
                 ' combo from processing it again.
                 e.Handled = True
                 'Annule la saisie
-            ElseIf Asc(e.KeyChar) = 27 Then
+            ElseIf Asc(e.KeyChar) = Keys.Escape Then
                 ' Escape restores the text saved at GotFocus. m_StrOldValue is shared with
                 ' Cbx_Dept, and each GotFocus overwrites it.
                 sender.Text = m_StrOldValue
@@ -613,10 +611,10 @@ Partial Public Class FormReleveImage
         Try
 
             'Accepte la saisie
-            If Asc(e.KeyChar) = 13 Then
+            If Asc(e.KeyChar) = Keys.Enter Then
                 e.Handled = True
                 'Annule la saisie
-            ElseIf Asc(e.KeyChar) = 27 Then
+            ElseIf Asc(e.KeyChar) = Keys.Escape Then
                 sender.Text = m_StrOldValue
             End If
 

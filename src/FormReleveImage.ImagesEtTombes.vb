@@ -377,14 +377,14 @@ Partial Public Class FormReleveImage
         Dim str_erreur As String = ""
 
         Try
-            If Not m_BolSupp And Asc(e.KeyChar) <> 27 Then
+            If Not m_BolSupp And Asc(e.KeyChar) <> Keys.Escape Then
                 ' Only digits are accepted, so the Enter character is also kept out once KeyDown
                 ' has saved. Escape goes on to restore the old value.
                 If Char.IsDigit(e.KeyChar) = False Then e.Handled = True
             Else
-                If Asc(e.KeyChar) = 27 Then
+                If Asc(e.KeyChar) = Keys.Escape Then
                     sender.Text = m_StrOldValue
-                ElseIf Asc(e.KeyChar) = 13 Then
+                ElseIf Asc(e.KeyChar) = Keys.Enter Then
                     e.Handled = True
                 End If
             End If
@@ -432,10 +432,10 @@ Partial Public Class FormReleveImage
         Try
             ' Escape restores the text captured on GotFocus. Enter, already handled in KeyDown, is
             ' kept out of the field.
-            If Asc(e.KeyChar) = 27 Then
+            If Asc(e.KeyChar) = Keys.Escape Then
 
                 sender.Text = m_StrOldValue
-            ElseIf Asc(e.KeyChar) = 13 Then
+            ElseIf Asc(e.KeyChar) = Keys.Enter Then
                 e.Handled = True
             End If
         Catch ex As Exception
@@ -484,9 +484,9 @@ Partial Public Class FormReleveImage
 
         Try
             ' Same Escape and Enter handling as for the notes.
-            If Asc(e.KeyChar) = 27 Then
+            If Asc(e.KeyChar) = Keys.Escape Then
                 sender.Text = m_StrOldValue
-            ElseIf Asc(e.KeyChar) = 13 Then
+            ElseIf Asc(e.KeyChar) = Keys.Enter Then
                 e.Handled = True
             End If
         Catch ex As Exception

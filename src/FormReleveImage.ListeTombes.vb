@@ -675,11 +675,10 @@ Partial Public Class FormReleveImage
     'Création de la ligne Sub qui permet de définir la procédure traitant l'événement lié au TextBox
     Private Sub Tbx_Age_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Tbx_Age.KeyPress
 
-        ' Code 27 is Escape and 13 is Enter. Setting Handled keeps the Enter character from
-        ' reaching the TextBox.
-        If Asc(e.KeyChar) = 27 Then
+        ' Setting Handled keeps the Enter character from reaching the TextBox.
+        If Asc(e.KeyChar) = Keys.Escape Then
             sender.Text = m_StrOldValue
-        ElseIf Asc(e.KeyChar) = 13 Then
+        ElseIf Asc(e.KeyChar) = Keys.Enter Then
             e.Handled = True
         End If
 

@@ -275,13 +275,13 @@ Partial Public Class FormReleveImage
 
         Try
             If m_StrFichier.Length = 0 Then
-                MsgBox("La sauvegarde n'est pas possible actuellement." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Le nom du fichier de sauvegarde n'est renseigné.", MsgBoxStyle.Exclamation)
+                MsgBox("La sauvegarde n'est pas possible actuellement." & vbCrLf & vbCrLf & "Le nom du fichier de sauvegarde n'est renseigné.", MsgBoxStyle.Exclamation)
                 Exit Function
             End If
 
             'Controle de l'auteur ou son mail
             If m_StrAuteur.Length = 0 Or m_StrMailAuteur.Length = 0 Then
-                MsgBox("La sauvegarde n'est pas possible actuellement." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Vous devez renseigner votre nom et votre adresse mail dans les propriétés du relevé.", MsgBoxStyle.Exclamation)
+                MsgBox("La sauvegarde n'est pas possible actuellement." & vbCrLf & vbCrLf & "Vous devez renseigner votre nom et votre adresse mail dans les propriétés du relevé.", MsgBoxStyle.Exclamation)
                 Exit Function
             End If
 
