@@ -406,7 +406,6 @@ Public Class FormPrincipal
         Dim Str_Erreur As String = ""
 
         Try
-            m_FormReleve = New FormReleveImage()
             mReleveActif(m_FormReleve, Str_Erreur)
             If Str_Erreur.Length = 0 Then
                 If m_FormReleve IsNot Nothing Then
@@ -453,7 +452,6 @@ Public Class FormPrincipal
         Dim Str_Erreur As String = ""
 
         Try
-            m_FormReleve = New FormReleveImage()
             mReleveActif(m_FormReleve, Str_Erreur)
             If Str_Erreur.Length = 0 Then
                 If m_FormReleve IsNot Nothing Then
@@ -502,7 +500,6 @@ Public Class FormPrincipal
         Dim Str_Erreur As String = ""
 
         Try
-            m_FormReleve = New FormReleveImage()
             mReleveActif(m_FormReleve, Str_Erreur)
             If Str_Erreur.Length = 0 Then
                 If m_FormReleve IsNot Nothing Then
@@ -523,7 +520,6 @@ Public Class FormPrincipal
         Dim Str_Erreur As String = ""
 
         Try
-            m_FormReleve = New FormReleveImage()
             mReleveActif(m_FormReleve, Str_Erreur)
             If Not (m_FormReleve Is Nothing) Then
                 m_FormReleve.Report()

@@ -231,10 +231,10 @@ Public Class FormPropReleve
       ' m_BolReleveModif is set by any user edit of a field and is never reset here, so once
       ' edited every cancel asks for confirmation.
       If m_BolReleveModif Then
-        result = CType(MsgBox("Vous devez modifié les propriétés du relevé." & vbCrLf & vbCrLf & _
+        result = MsgBox("Vous devez modifié les propriétés du relevé." & vbCrLf & vbCrLf & _
                               "Si vous continuez les modifications seront perdues." & vbCrLf & vbCrLf & _
                               "Voulez vous continuer ?", MsgBoxStyle.Question Or _
-                                                        MsgBoxStyle.YesNo), MsgBoxResult)
+                                                        MsgBoxStyle.YesNo)
         If result = MsgBoxResult.Yes Then
           Me.Close()
         End If
@@ -252,10 +252,10 @@ Public Class FormPropReleve
       ' Runs on every close, including after Btn_Valider and Btn_Annuler; answering No cancels the
       ' close and keeps the dialog open.
       If mProprietesInvalides() Then
-        result = CType(MsgBox("Vous devez renseigner les informations du relevé." & vbCrLf & vbCrLf & _
+        result = MsgBox("Vous devez renseigner les informations du relevé." & vbCrLf & vbCrLf & _
                               "Si vous continuez le relevé sera fermé." & vbCrLf & vbCrLf & _
                               "Voulez vous continuer ?", MsgBoxStyle.Question Or _
-                                                        MsgBoxStyle.YesNo), MsgBoxResult)
+                                                        MsgBoxStyle.YesNo)
         If result = MsgBoxResult.No Then
           e.Cancel = True
         End If

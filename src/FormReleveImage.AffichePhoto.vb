@@ -33,8 +33,8 @@ Partial Public Class FormReleveImage
                     ' Zoom is a percentage of the rotated size, so 2000 x 1500 turned 90 degrees
                     ' at 50 gives 750 x 1000. A zoom that gives a width or height of 0 makes New
                     ' Bitmap throw.
-                    iW = ImageX.Width * CSng(0.01) * Dcm_NouveauZoom
-                    iH = ImageX.Height * CSng(0.01) * Dcm_NouveauZoom
+                    iW = ImageX.Width * 0.01! * Dcm_NouveauZoom
+                    iH = ImageX.Height * 0.01! * Dcm_NouveauZoom
                     BmpZoom = New Bitmap(iW, iH)
                     Dim dfx As Graphics
                     dfx = Graphics.FromImage(BmpZoom)

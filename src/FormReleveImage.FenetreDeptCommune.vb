@@ -417,7 +417,7 @@ Partial Public Class FormReleveImage
 
         Try
 
-            m_StrOldValue = CType(sender.Text, String)
+            m_StrOldValue = sender.Text
 
         Catch ex As Exception
             Str_Erreur = "Procedure FormReleveImage(Cbx_Com_GotFocus); Erreur : " & ex.Message
@@ -491,7 +491,7 @@ Partial Public Class FormReleveImage
 
             If sender.Text.Length > 0 Then
 
-                SearchString = CType(sender.Text, String)
+                SearchString = sender.Text
                 ' FindString is a case-insensitive prefix search, so the found item is compared
                 ' exactly below. For example, "saint" finds "Saint-Malo", the texts differ, and
                 ' Inx becomes -1.
@@ -570,7 +570,7 @@ Partial Public Class FormReleveImage
         Dim Str_Erreur As String = ""
 
         Try
-            m_StrOldValue = CType(sender.Text, String)
+            m_StrOldValue = sender.Text
         Catch ex As Exception
             Str_Erreur = "Procedure FormReleveImage(Cbx_DeptNais_GotFocus); Erreur : " & ex.Message
         Finally
@@ -668,9 +668,9 @@ Partial Public Class FormReleveImage
             'Déselectionne la commune et reset la commune et le dept en mémoire
             If sender.Text.Length = 0 Then
 
-                ' CType(-1, String) gives "-1", the marker for "no department". It is read back as
-                ' a number further down.
-                Str_IdDeptMem = CType(-1, String)
+                ' "-1" is the marker for "no department". It is read back as a number further
+                ' down.
+                Str_IdDeptMem = "-1"
 
             Else
 
@@ -679,7 +679,7 @@ Partial Public Class FormReleveImage
 
                 If InxB = -1 Then
 
-                    Str_IdDeptMem = CType(-1, String)
+                    Str_IdDeptMem = "-1"
 
                 Else
 
@@ -689,7 +689,7 @@ Partial Public Class FormReleveImage
                     Dim XmlEle As XmlElement = CType(m_XmlDocCata.SelectSingleNode("//catalogue/depts/dept[@cbx='" & InxB.ToString & "']"), XmlElement)
 
                     If XmlEle Is Nothing Then
-                        Str_IdDeptMem = CType(-1, String)
+                        Str_IdDeptMem = "-1"
                     Else
                         'Recupère l'ID du dept ou se situe la commune
                         Str_IdDept = XmlEle.GetAttribute("iddept")

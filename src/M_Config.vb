@@ -6,17 +6,14 @@ Module M_Config
     ''' </summary>
     Public Sub ChargeDocXml(ByRef XmlDoc As XmlDocument, ByVal Str_Chemin As String)
 
-        Dim Str_Chemin_Src_Flux As String = ""
-
         Try
-            Str_Chemin_Src_Flux = Str_Chemin
-            If Dir(Str_Chemin_Src_Flux, FileAttribute.Archive) = "" Then
+            If Dir(Str_Chemin, FileAttribute.Archive) = "" Then
                 InitConfig(XmlDoc)
                 ' If saving fails, the default document is still returned in XmlDoc.
-                XmlDoc.Save(Str_Chemin_Src_Flux)
+                XmlDoc.Save(Str_Chemin)
             Else
                 XmlDoc = New XmlDocument()
-                XmlDoc.Load(Str_Chemin_Src_Flux)
+                XmlDoc.Load(Str_Chemin)
             End If
 
         Catch ex As Exception

@@ -121,7 +121,6 @@ Module M_XmlDocObvorio
 
 
 	Public Sub RefreshList(ByRef Lv As ListView, ByRef XmlDoc As XmlDocument)
-		Dim Bln_Temp As Boolean = True
 		Dim i_Col As Int32
 		Dim Item_En_Cours As ListViewItem
 		Dim Str_Num As String
