@@ -50,21 +50,21 @@ Public Class ReleveTests
                      SaisirTombe(Releve, "12", "Dupont", "Dupont", "Pierre", "Martin", "12/03/1900", "ca1970", "70", "1970", "05", "Gap", "Maire", "Croix")
                      SaisirTombe(Releve, "13", Nothing, "Arnaud", "Marie", Nothing, "?1880", "05/1950")
 
-                     For Each Type_Ext As Tuple(Of Integer, String) In {Tuple.Create(1, ".Cgw"), Tuple.Create(2, ".Csv"), Tuple.Create(3, ".Cgwx")}
+                     For Each Type_Ext As Tuple(Of Integer, String) In {Tuple.Create(Cst_TypeCgw, ".Cgw"), Tuple.Create(Cst_TypeCsv, ".Csv"), Tuple.Create(Cst_TypeCgwx, ".Cgwx")}
                          ' Enregistrer sous: the type comes from the dialog's filter, as mSave hands it on.
                          Dim Fichier As String = Path.Combine(Dossier, "05_-_Gap" & Type_Ext.Item2)
                          Dim Erreur As String = ""
                          Releve.TypeReleve = Type_Ext.Item1
                          Releve.Fichier = Fichier
                          Assert.True(Releve.Save(Erreur), Erreur)
-                         Assert.Equal(Type_Ext.Item1 = 3, File.ReadAllText(Fichier).StartsWith("<?xml"))
+                         Assert.Equal(Type_Ext.Item1 = Cst_TypeCgwx, File.ReadAllText(Fichier).StartsWith("<?xml"))
 
                          ' Ouvrir, as FormPrincipal.OpenFile does, then Enregistrer to the same file.
                          Dim Ouvert As New FormReleveImage()
                          Ouvert.MdiParent = Principal
                          Ouvert.CheminConfig = My.Application.Info.DirectoryPath & "\Config.xml"
                          Ouvert.Fichier = Fichier
-                         If Type_Ext.Item1 = 3 Then Ouvert.LoadCgwx(Fichier, Erreur) Else Ouvert.LoadCgw(Fichier, Erreur)
+                         If Type_Ext.Item1 = Cst_TypeCgwx Then Ouvert.LoadCgwx(Fichier, Erreur) Else Ouvert.LoadCgw(Fichier, Erreur)
                          Ouvert.Show()
                          Pomper()
                          Assert.Equal("", Erreur)
@@ -74,7 +74,7 @@ Public Class ReleveTests
                          Assert.Equal({"05", "Gap", "05000", "05061", "Cimetière communal", "Jean Dupont", "jean@example.org"},
                                       {"dept", "commune", "cp", "insee", "cimetiere", "auteur", "mail"}.Select(Function(L) Entete(Ouvert, L)).ToArray())
                          Assert.True(Ouvert.Save(Erreur), Erreur)
-                         Assert.Equal(If(Type_Ext.Item1 = 3, "<?xml", "Jean Dupont;jean@example.org"), File.ReadAllLines(Fichier)(0).Substring(0, If(Type_Ext.Item1 = 3, 5, 28)))
+                         Assert.Equal(If(Type_Ext.Item1 = Cst_TypeCgwx, "<?xml", "Jean Dupont;jean@example.org"), File.ReadAllLines(Fichier)(0).Substring(0, If(Type_Ext.Item1 = Cst_TypeCgwx, 5, 28)))
                          Ouvert.Close()
                      Next
 
@@ -100,7 +100,7 @@ Public Class ReleveTests
                      Assert.Equal("Vous devez renseigner votre nom et votre adresse mail.", Refus.Single())
                      Assert.Equal("", Releve.DocMwgXml.SelectSingleNode("//releve/entete/info[@libelle='auteur']").InnerText)
                      Releve.Fichier = Fichier
-                     Releve.TypeReleve = 1
+                     Releve.TypeReleve = Cst_TypeCgw
                      Dim Messages As List(Of String) = RepondreMessages(DialogResult.OK)
                      Assert.False(Releve.Save(""))
                      Assert.Contains("Vous devez renseigner votre nom et votre adresse mail", Messages.Single())
